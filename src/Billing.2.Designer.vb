@@ -1,0 +1,52 @@
+Partial Class Billing
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label_Amount As Label
+    Friend WithEvents Textbox_Amount As TextBox
+    Friend WithEvents Textbox_Remarks As TextBox
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents Button_Delete As Button
+    Friend WithEvents ContextMenuStripEditor As ContextMenuStrip
+    Friend WithEvents Menu_Strip_Delete As ToolStripMenuItem
+    Friend WithEvents GroupBox_Bill_Type As GroupBox
+    Friend WithEvents RadioButton_Others As RadioButton
+    Friend WithEvents RadioButton_Water_Connection_Fee As RadioButton
+    Friend WithEvents RadioButton_New_Tenant_Fee As RadioButton
+    Friend WithEvents RadioButton_Membership_Fee As RadioButton
+    Friend WithEvents RadioButton_Water As RadioButton
+    Friend WithEvents GroupBox_Water_Bill As GroupBox
+    Friend WithEvents TextBox_Rate_Water As TextBox
+    Friend WithEvents TextBox_Consumption_Water As TextBox
+    Friend WithEvents TextBox_Present_Water_Reading As TextBox
+    Friend WithEvents TextBox_Previous_Water_Reading As TextBox
+    Friend WithEvents Label_Bill_Month_Water As Label
+    Friend WithEvents Label_Rate_Water As Label
+    Friend WithEvents Label_Consumption_Water As Label
+    Friend WithEvents Label_Present_Water As Label
+    Friend WithEvents Label_Previous_Water As Label
+    Friend WithEvents Button_Compute_Water As Button
+    Friend WithEvents RadioButton_Parking_Fee As RadioButton
+    Friend WithEvents RadioButton_Monthly_Dues As RadioButton
+    Friend WithEvents Label_Previous_Billing_Month As Label
+    Friend WithEvents Label_Previous_Billing_Water As Label
+    Friend WithEvents TextBox_Particulars As TextBox
+    Friend WithEvents TextBox_Billing_Previous_Water As TextBox
+    Friend WithEvents GroupBox_MD As GroupBox
+    Friend WithEvents Label_Select_MD As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents GroupBox_PF As GroupBox
+    Friend WithEvents Label_Select_PF As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label_Remarks As Label
+    Friend WithEvents RadioButton_Electricity As RadioButton
+    Friend WithEvents RadioButton_Electricity_Connection_Fee As RadioButton
+    Friend WithEvents GroupBox_Electricity_Bill As GroupBox
+    Friend WithEvents DateTimePicker_Manual_Electricity As DateTimePicker
+    Friend WithEvents TextBox_Billing_Previous_Electricity As TextBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Label_Previous_Billing_Electricity As Label
+    Friend WithEvents Button_Compute_Electricity As Button
+    Friend WithEvents TextBox_Rate_Electricity As TextBox
+    Friend WithEvents TextBox_Consumption_Electricity As TextBox
+    Friend WithEvents TextBox_Present_Electricity_Reading As TextBox
+End Class

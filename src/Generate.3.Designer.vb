@@ -1,0 +1,4 @@
+Partial Class Generate
+    Inherits System.Windows.Forms.Form
+
+End Class

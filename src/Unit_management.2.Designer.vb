@@ -1,0 +1,54 @@
+Partial Class Unit_management
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DataGridView_All As DataGridView
+    Friend WithEvents ContextMenuStrip_View_Owner As ContextMenuStrip
+    Friend WithEvents GroupBox_Owner As GroupBox
+    Friend WithEvents Button_Generate As Button
+    Friend WithEvents Button_Add_Owner As Button
+    Friend WithEvents Textbox_Last_Name As TextBox
+    Friend WithEvents Textbox_First_Name As TextBox
+    Friend WithEvents Textbox_Account_Number As TextBox
+    Friend WithEvents Label_Unit As Label
+    Friend WithEvents Label_LN As Label
+    Friend WithEvents Label_FN As Label
+    Friend WithEvents Label_AN As Label
+    Friend WithEvents Button_Random_OMI As Button
+    Friend WithEvents Textbox_Transaction_Reference_Number As TextBox
+    Friend WithEvents Label_Exporting_Owner As Label
+    Friend WithEvents ProgressBar_Excel_Owner As ProgressBar
+    Friend WithEvents TextBox_Log As TextBox
+    Friend WithEvents Button_Export_To_Excel_Owner As Button
+    Friend WithEvents Textbox_Random_Account_Number As TextBox
+    Friend WithEvents Button_Random_AN As Button
+    Friend WithEvents CheckBox_Search_All_byAccountNumber As CheckBox
+    Friend WithEvents CheckBox_Search_All_byLastName As CheckBox
+    Friend WithEvents Button_Update_Owner As Button
+    Friend WithEvents Button_Refresh As Button
+    Friend WithEvents Button_Add_Tenant As Button
+    Friend WithEvents TextBox_Search_All As TextBox
+    Friend WithEvents Label_Unit_Number As Label
+    Friend WithEvents add_new_owner As ToolStripMenuItem
+    Friend WithEvents edit_owner As ToolStripMenuItem
+    Friend WithEvents Label_Active As Label
+    Friend WithEvents ComboBox_Active As ComboBox
+    Friend WithEvents ComboBox_Officer As ComboBox
+    Friend WithEvents ComboBox_Bill_MD As ComboBox
+    Friend WithEvents Label_Officer As Label
+    Friend WithEvents Label_Bill_MD As Label
+    Friend WithEvents TextBox_Vehicles As TextBox
+    Friend WithEvents Label_Vehicles As Label
+    Friend WithEvents TextBox_Initial_Water_Meter_Reading As TextBox
+    Friend WithEvents Label_IWMR As Label
+    Friend WithEvents Textbox_Water_Meter_Serial_Number As TextBox
+    Friend WithEvents Textbox_Email As TextBox
+    Friend WithEvents Textbox_Mobile As TextBox
+    Friend WithEvents Label_WMSN As Label
+    Friend WithEvents Label_Email As Label
+    Friend WithEvents Label_Mobile As Label
+    Friend WithEvents TextBox_Area As TextBox
+    Friend WithEvents Label_Area As Label
+    Friend WithEvents TextBox_Unit_Location As TextBox
+    Friend WithEvents Label_Unit_Location As Label
+    Friend WithEvents TextBox_Initial_Electricity_Meter_Reading As TextBox
+End Class

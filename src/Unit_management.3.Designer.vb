@@ -1,0 +1,53 @@
+Partial Class Unit_management
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label_IEMR As Label
+    Friend WithEvents TextBox_Electricity_Meter_Serial_Number As TextBox
+    Friend WithEvents Label_EMSN As Label
+    Friend WithEvents add_new_tenant As ToolStripMenuItem
+    Friend WithEvents view_all_tenants As ToolStripMenuItem
+    Friend WithEvents TextBox_TAN As TextBox
+    Friend WithEvents TextBox_TEA As TextBox
+    Friend WithEvents TextBox_TMN As TextBox
+    Friend WithEvents TextBox_TLN As TextBox
+    Friend WithEvents TextBox_TFN As TextBox
+    Friend WithEvents Label_TAN As Label
+    Friend WithEvents Label_TEA As Label
+    Friend WithEvents Label_TMN As Label
+    Friend WithEvents Label_TLN As Label
+    Friend WithEvents Label_TFN As Label
+    Friend WithEvents Label_Present_Tenant As Label
+    Friend WithEvents DataGridView_Tenant As DataGridView
+    Friend WithEvents ContextMenuStrip_Edit_Delete_Tenant As ContextMenuStrip
+    Friend WithEvents edit_tenant As ToolStripMenuItem
+    Friend WithEvents delete_tenant As ToolStripMenuItem
+    Friend WithEvents Button_Update_Tenant As Button
+    Friend WithEvents TextBox_TFN_Temp As TextBox
+    Friend WithEvents TextBox_TLN_Temp As TextBox
+    Friend WithEvents TextBox_Search_Tenant As TextBox
+    Friend WithEvents Button_Export_To_Excel_Tenant As Button
+    Friend WithEvents Label_Exporting_Tenant As Label
+    Friend WithEvents ProgressBar_Excel_Tenant As ProgressBar
+    Friend WithEvents Label_help As Label
+    Friend WithEvents Label_KB_ID As Label
+    Friend WithEvents view_all_owners As ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip_Delete_Owner As ContextMenuStrip
+    Friend WithEvents delete_owner_account As ToolStripMenuItem
+    Friend WithEvents DataGridView_Owner As DataGridView
+    Friend WithEvents TextBox_Search_Owner As TextBox
+    Friend WithEvents CheckBox_Search_Owner_byLastname As CheckBox
+    Friend WithEvents CheckBox_Search_Owner_byAccountNumber As CheckBox
+    Friend WithEvents Textbox_Transaction_Reference_Number_OMI As TextBox
+    Friend WithEvents Label_Present_Owner As Label
+    Friend WithEvents Label_Connecting As Label
+    Friend WithEvents Label_Back As Label
+    Friend WithEvents GroupBox_All As GroupBox
+    Friend WithEvents Button_Clear_Search_All As Button
+    Friend WithEvents Button_Search_All As Button
+    Friend WithEvents GroupBox_All_Owner As GroupBox
+    Friend WithEvents Button_Clear_Search_Owner As Button
+    Friend WithEvents Button_Search_Owner As Button
+    Friend WithEvents GroupBox_All_Tenant As GroupBox
+    Friend WithEvents GroupBox_Tenant As GroupBox
+    Friend WithEvents Button1 As Button
+End Class

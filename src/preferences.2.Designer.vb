@@ -1,0 +1,52 @@
+Partial Class preferences
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label_PW As Label
+    Friend WithEvents Label_Water_Rate As Label
+    Friend WithEvents TextBox_Water_Rate As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents TextBox_Water_Minimum As TextBox
+    Friend WithEvents Label_Parking_Fee As Label
+    Friend WithEvents TextBox_Parking_Fee As TextBox
+    Friend WithEvents TextBox_Log As TextBox
+    Friend WithEvents TextBox_Incentive As TextBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents TextBox_Membership_FA As TextBox
+    Friend WithEvents TextBox_New_Tenant_FA As TextBox
+    Friend WithEvents TextBox_Water_Connection As TextBox
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Label_Preferences As Label
+    Friend WithEvents Label_HOA_Name As Label
+    Friend WithEvents TextBox_HOA_Name As TextBox
+    Friend WithEvents Label_NOU As Label
+    Friend WithEvents Label_Select_Billing As Label
+    Friend WithEvents CheckBox_Water As CheckBox
+    Friend WithEvents CheckBox_Electricity As CheckBox
+    Friend WithEvents TextBox_Electricity_Minimum As TextBox
+    Friend WithEvents Label_Water_Minimum_Electricity As Label
+    Friend WithEvents TextBox_Electricity_Rate As TextBox
+    Friend WithEvents Label_Electricity_Rate As Label
+    Friend WithEvents TextBox_Electricity_Connection As TextBox
+    Friend WithEvents Label_Electricity_Conn_Fee As Label
+    Friend WithEvents CheckBox_Parking As CheckBox
+    Friend WithEvents CheckBox_New_Tenant As CheckBox
+    Friend WithEvents CheckBox_Other As CheckBox
+    Friend WithEvents Label_Updating As Label
+    Friend WithEvents ProgressBar1 As ProgressBar
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents PictureBox_Village As PictureBox
+    Friend WithEvents PictureBox_Condo As PictureBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents PictureBox_Apartment As PictureBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Button_Preferences_Save As Button
+    Friend WithEvents BackgroundWorker2 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents TextBox_KB_ID As TextBox
+    Friend WithEvents Button_Preferences_Update As Button
+    Friend WithEvents CheckBox_OMI As CheckBox
+    Friend WithEvents Label_Connecting As Label
+End Class
