@@ -3,11 +3,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class Billing
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Auto picks the Unicode entry point and lParam is marshaled as a wide string, so the text
-    ''' reaches SendMessage as UTF-16.
-    ''' </summary>
-    Private Declare Auto Function SendMessage Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, <MarshalAs(UnmanagedType.LPWStr)> ByVal lParam As String) As Integer
 
     ''' <summary>
     ''' Runs on each change of the manual water month. If any water bill of this account already has

@@ -117,4 +117,60 @@ Partial Public Class Billing
             MyBase.Dispose(disposing)
         End Try
     End Sub
+
+    Public Sub Billing_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        If Label_Unit_Number.Text = String.Empty Then
+            Me.Cursor = Cursors.Default
+            MsgBox("To select a particular unit for billing transaction, place the cursor and right-click inside the bounding lines of its corresponding row.", MsgBoxStyle.Information, "AlbeLia®")
+            Me.Close()
+            Exit Sub
+        End If
+
+        Button_Random_Click(sender, e)
+        Timer1.Enabled = True
+
+        GroupBox_Delete_Billing.Visible = False
+        GroupBox_Unit.Visible = True
+        DataGridView_Billing.Enabled = True
+        GroupBox_Bill_Type.Enabled = True
+
+        Button_Clear_Click(sender, e)
+        SendMessage(Textbox_Remarks.Handle, &H1501, 0, "Type here no special character")
+        SendMessage(TextBox_Particulars.Handle, &H1501, 0, "Type here no special character")
+    End Sub
+
+    Private Sub Groupbox_bill_hide()
+        GroupBox_Bill_Type.Visible = False
+        GroupBox_Water_Bill.Visible = False
+        GroupBox_Electricity_Bill.Visible = False
+        GroupBox_MD.Visible = False
+        GroupBox_PF.Visible = False
+        GroupBox_Amount.Visible = False
+    End Sub
+
+    Private Sub Groupbox_bill_show()
+        GroupBox_Bill_Type.Visible = True
+    End Sub
+
+    Private Sub Button_Random_Click(sender As Object, e As EventArgs) Handles Button_Random.Click
+        Dim reference As String
+        Try
+            If connection.State = ConnectionState.Closed Then connection.Open()
+            Using cmd As New MySqlCommand("Select count(*) from " & TableName & " where KB_ID=@kb and Account_Number=@acct and Transaction_Reference_Number=@trn", connection)
+                cmd.Parameters.AddWithValue("@kb", My.Settings.KB_ID)
+                cmd.Parameters.AddWithValue("@acct", Textbox_Account_Number.Text)
+                cmd.Parameters.AddWithValue("@trn", "")
+                ' A reference already used for this account is drawn again.
+                Do
+                    reference = New Random().Next(1, 999999999).ToString.PadLeft(9, "0")
+                    cmd.Parameters("@trn").Value = reference
+                Loop While CInt(cmd.ExecuteScalar()) > 0
+            End Using
+            Textbox_Transaction_Reference_Number.Text = reference
+        Catch ex As Exception
+            MsgBox(ex.Message & " Checking your internet connection may solve the problem.", MsgBoxStyle.Exclamation, "AlbeLia®")
+        Finally
+            connection.Close()
+        End Try
+    End Sub
 End Class

@@ -4,14 +4,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class Generate
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' The string is marshalled as LPWStr because the cue-banner message reads its lParam as a
-    ''' Unicode string. Any other string marshalling would show garbled placeholder text.
-    ''' </summary>
-    Private Declare Auto Function SendMessage Lib "user32.dll" (ByVal hWnd As IntPtr,
-                                                    ByVal msg As Integer,
-                                                    ByVal wParam As Integer,
-                                                    <MarshalAs(UnmanagedType.LPWStr)> ByVal lParam As String) As Int32
 
     Private Sub Button_Subsc_Hist_Click(sender As Object, e As EventArgs) Handles Button_Subsc_Hist.Click
         Cursor = Cursors.WaitCursor

@@ -22,7 +22,7 @@ Partial Public Class Generate
         Dim dtv As New DataTable
         Dim dta As New DataTable
 
-        Dim oMail As New SmtpMail(TRIAL_SOFTWARE.D(My.Settings.User_trial_ID_))
+        Dim oMail As New SmtpMail(w.D(My.Settings.User_trial_ID_))
         Dim oServer As New SmtpServer("smtp.gmail.com")
         Dim oSmtp As New SmtpClient
 

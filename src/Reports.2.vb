@@ -4,12 +4,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class reports
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Declared with a wide-string lParam so the cue banner text reaches the text box as Unicode.
-    ''' </summary>
-    <DllImport("user32.dll", EntryPoint:="SendMessage", CharSet:=CharSet.Auto)>
-    Private Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As Int32, ByVal wParam As Int32, <MarshalAs(UnmanagedType.LPWStr)> ByVal lParam As String) As Int32
-    End Function
 
     Private Sub Button_Search_Click(sender As Object, e As EventArgs) Handles Button_Search.Click
         Cursor = Cursors.WaitCursor

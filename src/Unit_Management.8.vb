@@ -7,13 +7,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class Unit_management
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Auto with LPWStr on lParam passes the string as UTF-16 to the native text box handle.
-    ''' </summary>
-    Private Declare Auto Function SendMessage Lib "user32.dll" (
-    ByVal hWnd As IntPtr, ByVal msg As Int32,
-    ByVal wParam As Int32,
-    <MarshalAs(UnmanagedType.LPWStr)> ByVal lParam As String) As Int32
 
     ''' <summary>
     ''' Fill appends to whatever rows the table already holds. Only values are parameters: the table

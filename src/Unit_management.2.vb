@@ -5,11 +5,6 @@ Partial Public Class Unit_management
 
 #Region "Auto Hide Search Box"
     ''' <summary>
-    ''' Declared Auto with an LPWStr parameter so the text reaches the edit control as a UTF-16
-    ''' pointer, the form the cue-banner message expects.
-    ''' </summary>
-    Private Declare Auto Function SendMessage Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, <MarshalAs(UnmanagedType.LPWStr)> ByVal lParam As String) As Integer
-    ''' <summary>
     ''' Only clicks on the bare form raise this event. Clicks on child controls go to those controls
     ''' instead.
     ''' </summary>

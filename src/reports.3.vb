@@ -4,11 +4,6 @@ Imports MySql.Data.MySqlClient
 Partial Public Class reports
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Declared with LPWStr marshaling so the cue text reaches the edit control as a Unicode
-    ''' string.
-    ''' </summary>
-    Private Declare Auto Function SendMessage Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, <MarshalAs(UnmanagedType.LPWStr)> ByVal lParam As String) As Int32
 
     Private Sub Reports_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Cursor = Cursors.WaitCursor
