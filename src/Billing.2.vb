@@ -90,4 +90,16 @@ Partial Public Class Billing
     Private Sub Textbox_Previous_Water_Reading_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TextBox_Previous_Water_Reading.Validating
         TextBox_Previous_Water_Reading.Text = TextBox_Previous_Water_Reading.Text.Replace("'", "")
     End Sub
+    Private Sub Textbox_Present_Electricity_Reading_keypress(sender As Object, e As KeyPressEventArgs) Handles TextBox_Present_Electricity_Reading.KeyPress
+        e.Handled = Not (Char.IsNumber(e.KeyChar) Or Asc(e.KeyChar) = 8 Or e.KeyChar = "."c)
+    End Sub
+    Private Sub Textbox_Present_Electricity_Reading_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TextBox_Present_Electricity_Reading.Validating
+        TextBox_Present_Electricity_Reading.Text = TextBox_Present_Electricity_Reading.Text.Replace("'", "")
+    End Sub
+    Private Sub Textbox_Previous_Electricity_Reading_keypress(sender As Object, e As KeyPressEventArgs) Handles TextBox_Previous_Electricity_Reading.KeyPress
+        e.Handled = Not (Char.IsNumber(e.KeyChar) Or Asc(e.KeyChar) = 8 Or e.KeyChar = "."c)
+    End Sub
+    Private Sub Textbox_Previous_Electricity_Reading_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TextBox_Previous_Electricity_Reading.Validating
+        TextBox_Previous_Electricity_Reading.Text = TextBox_Previous_Electricity_Reading.Text.Replace("'", "")
+    End Sub
 End Class

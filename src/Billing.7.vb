@@ -83,7 +83,7 @@ Partial Public Class Billing
         Me.Cursor = Cursors.Default
 
     End Sub
-    Private Sub Button_Compute_Manual_Water_Click(sender As Object, e As EventArgs)
+    Private Sub Button_Compute_Manual_Water_Click(sender As Object, e As EventArgs) Handles Button_Compute_Water.Click
         Me.Cursor = Cursors.WaitCursor
 
         Dim dt As New DataTable
@@ -139,6 +139,10 @@ Partial Public Class Billing
                 End If
 
                 GroupBox_Bill_Type.Enabled = False
+                ' The Bill button sits in this group; Button_Cancel_Click goes by its caption.
+                GroupBox_Amount.Visible = True
+                GroupBox_Amount.Enabled = True
+                GroupBox_Amount.Text = "Water bill"
 
             Else
                 Me.Cursor = Cursors.Default
@@ -168,6 +172,90 @@ Partial Public Class Billing
 
         Finally
             dt.Dispose()
+            connection.Close()
+        End Try
+
+        Me.Cursor = Cursors.Default
+
+    End Sub
+    ''' <summary>
+    ''' The electricity twin of the water compute: same rules, with the electricity readings, rate,
+    ''' minimum and group.
+    ''' </summary>
+    Private Sub Button_Compute_Manual_Electricity_Click(sender As Object, e As EventArgs) Handles Button_Compute_Electricity.Click
+        Me.Cursor = Cursors.WaitCursor
+
+        Dim dt2 As New DataTable
+
+        Try
+            If connection.State = ConnectionState.Closed Then
+                connection.Open()
+            End If
+
+            LoadDB("Select * from " & TableName2 & " where KB_ID='" & My.Settings.KB_ID & "'", dt2, connection)
+
+            Dim Electricity_Minimum As Integer = dt2.Rows(0)("Electricity_Minimum")
+
+            Dim Consumption As Decimal
+
+            If CInt(TextBox_Present_Electricity_Reading.Text) >= CInt(TextBox_Previous_Electricity_Reading.Text) Then
+
+                Consumption = CInt(TextBox_Present_Electricity_Reading.Text) - CInt(TextBox_Previous_Electricity_Reading.Text)
+
+                TextBox_Consumption_Electricity.Text = Consumption.ToString()
+
+                If Consumption * CDec(TextBox_Rate_Electricity.Text) >= Electricity_Minimum Then
+
+                    Dim Amount As Decimal = Consumption * CDec(TextBox_Rate_Electricity.Text)
+
+                    Button_Bill_Manual.Visible = True
+                    Button_Cancel.Visible = False
+
+                    Textbox_Amount.Text = Amount.ToString()
+
+                    GroupBox_Electricity_Bill.Enabled = False
+
+                Else
+                    Button_Bill_Manual.Visible = True
+                    Label_Minimum.Visible = True
+                    Button_Cancel.Visible = False
+
+                    Textbox_Amount.Text = Electricity_Minimum.ToString
+
+                    GroupBox_Electricity_Bill.Enabled = False
+
+                End If
+
+                GroupBox_Bill_Type.Enabled = False
+                GroupBox_Amount.Visible = True
+                GroupBox_Amount.Enabled = True
+                GroupBox_Amount.Text = "Electricity bill"
+
+            Else
+                Me.Cursor = Cursors.Default
+                MsgBox("Enter Present Electricity Meter Reading higher than Or equal To " & TextBox_Previous_Electricity_Reading.Text.ToString(), vbInformation, "AlbeLia®")
+                TextBox_Present_Electricity_Reading.Focus()
+
+            End If
+
+            If Button_Cancel.Visible = True Then
+
+                Me.AcceptButton = Button_Cancel
+
+            ElseIf Button_Cancel.Visible = False Then
+
+                Me.AcceptButton = Button_Bill_Manual
+
+            End If
+
+        Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            MsgBox(ex.Message & " Checking your internet connection may solve the problem.", vbExclamation, "AlbeLia®")
+            connection.Close()
+            Exit Sub
+
+        Finally
+            dt2.Dispose()
             connection.Close()
         End Try
 

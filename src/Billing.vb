@@ -133,6 +133,8 @@ Partial Public Class Billing
         GroupBox_Unit.Visible = True
         DataGridView_Billing.Enabled = True
         GroupBox_Bill_Type.Enabled = True
+        ' The delete panel hid the bill types; LoginFormBillingDelete reloads through here only.
+        Groupbox_bill_show()
 
         Button_Clear_Click(sender, e)
         SendMessage(Textbox_Remarks.Handle, &H1501, 0, "Type here no special character")
@@ -172,5 +174,25 @@ Partial Public Class Billing
         Finally
             connection.Close()
         End Try
+    End Sub
+
+    Private Sub TextBox_Present_Water_Reading_TextChanged(sender As Object, e As EventArgs) Handles TextBox_Present_Water_Reading.TextChanged
+        Button_Compute_Water.Enabled = TextBox_Present_Water_Reading.Text <> String.Empty
+    End Sub
+
+    Private Sub TextBox_Present_Electricity_Reading_TextChanged(sender As Object, e As EventArgs) Handles TextBox_Present_Electricity_Reading.TextChanged
+        Button_Compute_Electricity.Enabled = TextBox_Present_Electricity_Reading.Text <> String.Empty
+    End Sub
+
+    Private Sub Textbox_Amount_TextChanged(sender As Object, e As EventArgs) Handles Textbox_Amount.TextChanged
+        Button_Bill_Manual.Enabled = Textbox_Amount.Text <> String.Empty
+    End Sub
+
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        Textbox_Transaction_Date.Text = Date.Now.ToString()
+    End Sub
+
+    Private Sub Button_Delete_Click(sender As Object, e As EventArgs) Handles Button_Delete.Click
+        LoginFormBillingDelete.ShowDialog()
     End Sub
 End Class
