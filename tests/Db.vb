@@ -46,7 +46,7 @@ Public Module Db
     ''' </summary>
     Public Function NewAccount(status As String, Optional daysCredited As Integer = 30, Optional units As Integer = 3) As String
         Dim kb = "T" & rnd.Next(100000000, 999999999).ToString() & "B"
-        Dim email = kb.ToLower() & "@test.example"
+        Dim email = kb.ToLower() & "@hoa.test"
         Dim started = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss")
         Exec("insert into subscribertb (KB_ID,status,email_address,trial_start_time,status_update_time,Password,total_days_credited,package_unit_count,amount) values (@p0,@p1,@p2,@p3,@p3,@p4,@p5,@p6,1425)",
              kb, status, email, started, "123456", daysCredited, units)

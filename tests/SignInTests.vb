@@ -20,3 +20,23 @@ Public Class SignInTests
                End Sub)
     End Sub
 End Class
+
+Public Class MainTests
+    <Fact>
+    Public Sub Main_opens_behind_the_gate_with_name_version_and_one_more_sign_in()
+        Ui.Run(Sub()
+                   Ui.Reset()
+                   Dim kb = Db.NewAccount("ACTIVE")
+                   Dim email = CStr(Db.Scalar("select email_address from subscribertb where KB_ID=@p0", kb))
+                   Gate.SignInWhenAsked(email, "123456")
+                   My.Forms.SplashScreen1 = Nothing
+                   My.Forms.Main = Nothing
+                   Main.Show()
+                   Assert.Equal("Test Homes " & kb, Main.Label_HOA.Text)
+                   Assert.Equal("Version: KB03", Main.Label_Version.Text)
+                   Assert.Equal(kb, Main.Label_KB_ID.Text)
+                   Assert.Equal(1, CInt(Db.Scalar("select sign_in from subscribertb where KB_ID=@p0", kb)))
+                   Main.Hide()
+               End Sub)
+    End Sub
+End Class

@@ -1,6 +1,9 @@
 Imports System.Reflection
 Imports System.Threading
 
+' The forms share one database connection and one UI thread: tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Test helper: runs test code on one UI thread with a message loop, so the forms' default
 ''' instances, timers and Await continuations behave as in the program. Modal message boxes are
@@ -15,35 +18,45 @@ Public Module Ui
 
     ''' <summary>Texts of the message boxes shown since the last Reset.</summary>
     Public ReadOnly Messages As New List(Of String)
+    ''' <summary>Set when the code under test asks the application to exit (or restart).</summary>
+    Public ExitRequested As Boolean
     ''' <summary>Picks the button to click for a message box text (default: Yes, else OK).</summary>
     Public Answer As Func(Of String, String) = Function(text) "Yes"
 
     Public Sub Reset()
         Messages.Clear()
         handlers.Clear()
+        ExitRequested = False
         Answer = Function(text) "Yes"
     End Sub
 
-    ''' <summary>Runs handler once on each form of type T that is shown (for ShowDialog).</summary>
+    ''' <summary>Runs handler once on each form of type T that is shown as a dialog.</summary>
     Public Sub OnShown(Of T As Form)(handler As Action(Of T))
         handlers.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) handler(DirectCast(f, T))))
     End Sub
 
     Public Sub Run(action As Action)
-        If uiThread Is Nothing Then
-            uiThread = New Thread(AddressOf Loop_) With {.IsBackground = True}
-            uiThread.SetApartmentState(ApartmentState.STA)
-            uiThread.Start()
-            started.WaitOne()
-        End If
+        SyncLock started
+            If uiThread Is Nothing Then
+                uiThread = New Thread(AddressOf Loop_, 64 * 1024 * 1024) With {.IsBackground = True}
+                uiThread.SetApartmentState(ApartmentState.STA)
+                uiThread.Start()
+                started.WaitOne()
+            End If
+        End SyncLock
         Dim failure As Exception = Nothing
-        host.Invoke(Sub()
-                        Try
-                            action()
-                        Catch ex As Exception
-                            failure = ex
-                        End Try
-                    End Sub)
+        Dim done As New ManualResetEvent(False)
+        host.BeginInvoke(New Action(Sub() Later(Sub()
+                                                      Try
+                                                          action()
+                                                      Catch ex As Exception
+                                                          failure = ex
+                                                      End Try
+                                                      done.Set()
+                                                  End Sub)))
+        If Not done.WaitOne(TimeSpan.FromSeconds(120)) Then
+            Throw New TimeoutException("UI still busy; open forms: " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.Name & If(f.Visible, "(shown)", "")).Distinct()) & " | messages: " & String.Join(" / ", Messages))
+        End If
         If failure IsNot Nothing Then Throw New Exception(failure.Message & " | messages: " & String.Join(" / ", Messages), failure)
     End Sub
 
@@ -58,19 +71,38 @@ Public Module Ui
         Return True
     End Function
 
-    ''' <summary>Clicks the button with this text on a form (as a user would).</summary>
-    Public Sub Click(form As Form, name As String)
-        DirectCast(form.Controls.Find(name, True)(0), Button).PerformClick()
-    End Sub
-
     Private Sub Loop_()
         host = New Control()
         host.CreateControl()
+        Dim handle = host.Handle
         Dim timer As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler timer.Tick, AddressOf Tick
         timer.Start()
+        ' Application.Exit asks every form first: this one refuses, so the tests' loop goes on.
+        Dim guard As New Form With {.ShowInTaskbar = False, .Size = New Size(1, 1), .StartPosition = FormStartPosition.Manual, .Location = New Point(-2000, -2000)}
+        AddHandler guard.FormClosing, Sub(s, e)
+                                          If e.CloseReason = CloseReason.ApplicationExitCall Then
+                                              ExitRequested = True
+                                              e.Cancel = True
+                                          End If
+                                      End Sub
+        guard.Show()
         started.Set()
         Application.Run()
+    End Sub
+
+    ''' <summary>
+    ''' Runs act from the message loop itself, as a click would: code run through Invoke gets a call
+    ''' context of its own, and with it other default instances of the forms (My.Forms).
+    ''' </summary>
+    Private Sub Later(act As Action)
+        Dim once As New Windows.Forms.Timer With {.Interval = 1}
+        AddHandler once.Tick, Sub()
+                                  once.Stop()
+                                  once.Dispose()
+                                  act()
+                              End Sub
+        once.Start()
     End Sub
 
     Private busy As Boolean
@@ -97,8 +129,16 @@ Public Module Ui
         Finally
             busy = False
         End Try
+        ' Run after this tick returns: a timer does not tick again while its handler runs.
         For Each a In todo
-            a()
+            Dim act = a
+            Later(Sub()
+                      Try
+                          act()
+                      Catch ex As Exception
+                          Messages.Add("Exception in a dialog handler: " & ex.ToString())
+                      End Try
+                  End Sub)
         Next
     End Sub
 
