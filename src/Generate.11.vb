@@ -358,7 +358,8 @@ Partial Public Class Generate
             Log_Memo("Sending cancelled.")
             Button_Cancel.Visible = False
             Label_Sending.Visible = False
-            Button_Send_BS.Visible = True
+            ' The billing statement panel gets its Send button back; the memo panel keeps its own.
+            Button_Send_BS.Visible = TextBox_Log_Email_BS.Visible
         End If
     End Sub
 

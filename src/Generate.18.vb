@@ -398,6 +398,8 @@ Partial Public Class Generate
 
             End If
 
+        Catch ex As OperationCanceledException
+            ' Button_Cancel stopped the run between two owners: no error to report.
         Catch ex As Exception
             MsgBox(ex.Message + " Checking your internet connection may solve the problem.", vbExclamation, "AlbeLia®")
             connection.Close()

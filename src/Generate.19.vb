@@ -183,6 +183,9 @@ Partial Public Class Generate
                     ExecuteNonQuery("update " & TableName2 & " set Memo='" & MySqlHelper.EscapeString(TextBox_Memo_Number.Text) & "' where KB_ID='" & My.Settings.KB_ID & "'", connection)
                 End If
             End If
+        Catch exp As OperationCanceledException
+            ' Button_Cancel stopped the run between two owners: the memo panel gets its send button back.
+            Button_Send_Memo.Visible = True
         Catch exp As Exception
             MsgBox(exp.Message & " Checking your internet connection may solve the problem.",
                    vbExclamation, "AlbeLia®")

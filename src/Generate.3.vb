@@ -180,7 +180,7 @@ Partial Public Class Generate
 
             Dim p = New Process()
             p.StartInfo.FileName = "Notepad.exe"
-            p.StartInfo.Arguments = Filepath
+            p.StartInfo.Arguments = """" & Filepath & """"
             p.Start()
         Catch ex As Exception
             MsgBox(ex.Message + " Checking your internet connection may solve the problem.", MsgBoxStyle.Exclamation, "AlbeLia®")

@@ -571,7 +571,7 @@ Public Class Payment
     ''' </summary>
     Private Sub BindCheckedlistBox()
 
-        Dim conn As New MySqlConnection
+        Dim conn As New MySqlConnection(DB_Path)
 
         Dim cmd As New MySqlCommand
         Try

@@ -78,7 +78,7 @@ Public Class other_income
         Amount = Amount.TrimEnd(".")
         Dim EmptyParticular As Boolean
         EmptyParticular = Textbox_Particulars.Text = String.Empty
-        If EmptyParticular = 1 Then
+        If EmptyParticular = -1 Then
             Me.Cursor = Cursors.Default
             MsgBox("Please specify what is this particular Other Income transaction.", vbQuestion, "AlbeLia®")
             Textbox_Particulars.Focus()

@@ -93,7 +93,7 @@ Partial Public Class reports
             ' Open the file in Notepad
             Dim notepadProcess As New Process()
             notepadProcess.StartInfo.FileName = "Notepad.exe"
-            notepadProcess.StartInfo.Arguments = file_path
+            notepadProcess.StartInfo.Arguments = """" & file_path & """"
             notepadProcess.Start()
         Catch ex As Exception
             Cursor = Cursors.Default

@@ -62,7 +62,8 @@ Public Class subscribe_kb
         Dim url As String = "https://billing.example/paymongo/checkout.php?email=" & SplashScreen1.TextBox_Enter_Email.Text & "&tdc=" & tdc.ToString & "&puc=" & puc.ToString & "&ssa=" & ssa.ToString & "&kbid=" & kbid.ToString & "&trn=" & trn.ToString
         Dim psi As New ProcessStartInfo
         psi.UseShellExecute = True
-        psi.FileName = url
+        psi.FileName = "xdg-open"
+        psi.Arguments = """" & url & """"
         Dim myProcess As New System.Diagnostics.Process()
         myProcess.StartInfo = psi
         myProcess.Start()
@@ -78,7 +79,8 @@ Public Class subscribe_kb
         Dim url As String = "https://billing.example/paypal/accessToken.php?email=" & SplashScreen1.TextBox_Enter_Email.Text & "&tdc=" & tdc.ToString & "&puc=" & puc.ToString & "&ssa=" & ssa.ToString & "&kbid=" & kbid.ToString & "&trn=" & trn.ToString
         Dim psi As New ProcessStartInfo
         psi.UseShellExecute = True
-        psi.FileName = url
+        psi.FileName = "xdg-open"
+        psi.Arguments = """" & url & """"
         Dim myProcess As New System.Diagnostics.Process()
         myProcess.StartInfo = psi
         myProcess.Start()
