@@ -218,6 +218,7 @@ Partial Public Class Unit_management
                 GroupBox_All.Visible = False
                 GroupBox_All_Owner.Visible = False
                 GroupBox_All_Tenant.Visible = True
+                Button_Export_To_Excel_Tenant.Visible = True
                 GroupBox_Owner.Visible = False
                 GroupBox_Owner.Text = ""
                 Button_Clear_Click(sender, e)

@@ -225,7 +225,6 @@ Partial Public Class Unit_management
                             ' both built from FirstDayOfMonth(Now) with the same "yyyy-MM-dd"
                             ' format. Keep the two in step.
                             ExecuteNonQuery("update " + TableName1 + " set Previous_Month_Year_OMI='" + FirstDayOfMonth(Now).ToString("yyyy-MM-dd") + "' where KB_ID='" + My.Settings.KB_ID + "' and Account_Number='" + SqlValue(Textbox_Account_Number.Text) + "'", connection)
-                        End If
                         Dim officer_OMI_amount As Decimal
                         LoadDB("select Officer_Monthly_Incentive as officer_OMI_amount from " + TableName2 + " where KB_ID='" + My.Settings.KB_ID + "'", dt_omi_incentive_amount, connection)
                         ' A NULL incentive assigns Nothing to a Decimal, which makes it 0. CStr
@@ -239,6 +238,7 @@ Partial Public Class Unit_management
                         ' around these statements. If a later statement fails, the rows already
                         ' written stay written, and the Catch only shows the message.
                         ExecuteNonQuery("insert into " + TableName + "(KB_ID,Unit_Number,Account_Number,First_Name,Last_Name,Transaction_Reference_Number,Transaction_Date,Amount,Transaction_Type,Bill_Status,For_Month_Year) values ('" + My.Settings.KB_ID + "','" + SqlValue(Label_Unit_Number.Text) + "','" + SqlValue(Textbox_Account_Number.Text) + "','" + SqlValue(Textbox_First_Name.Text) + "','" + SqlValue(Textbox_Last_Name.Text) + "','" + SqlValue(Textbox_Transaction_Reference_Number_OMI.Text) + "','" + Now.ToString("yyyy-MM-dd") + "','" + CStr(officer_OMI_amount) + "','Officer Monthly Incentive','Unused','" + FirstDayOfMonth(Now).ToString("yyyy-MM-dd") + "')", connection)
+                        End If
                         ' This SET list is repeated in four branches. A column added to one must
                         ' be added to all four, or some paths will stop saving it.
                         ExecuteNonQuery("update " + TableName5 + " Set First_Name='" + SqlValue(Textbox_First_Name.Text) + "',Last_Name='" + SqlValue(Textbox_Last_Name.Text) + "',Mobile_Phone='" + SqlValue(Textbox_Mobile.Text) + "',Unit_Area='" + SqlValue(TextBox_Area.Text) + "',Email_Address='" + SqlValue(Textbox_Email.Text) + "',Unit_Location='" + SqlValue(TextBox_Unit_Location.Text) + "',Water_Meter_Serial_Number='" + SqlValue(Textbox_Water_Meter_Serial_Number.Text) + "',Initial_Water_Meter_Reading='" + SqlValue(TextBox_Initial_Water_Meter_Reading.Text) + "',Electricity_Meter_Serial_Number='" + SqlValue(TextBox_Electricity_Meter_Serial_Number.Text) + "',Initial_Electricity_Meter_Reading='" + SqlValue(TextBox_Initial_Electricity_Meter_Reading.Text) + "',Vehicles='" + SqlValue(TextBox_Vehicles.Text) + "',Bill_Monthly_Dues='" & SqlValue(ComboBox_Bill_MD.SelectedItem) & "',Officer='" & SqlValue(ComboBox_Officer.SelectedItem) & "',Active='" & SqlValue(ComboBox_Active.SelectedItem) & "' where KB_ID='" + My.Settings.KB_ID + "' and Account_Number='" & SqlValue(Textbox_Account_Number.Text) & "'", connection)
@@ -252,7 +252,6 @@ Partial Public Class Unit_management
                     Else
                         If ComboBox_Officer.SelectedItem = "Yes" Then
                             ExecuteNonQuery("update " + TableName1 + " set Previous_Month_Year_OMI='" + FirstDayOfMonth(Now).ToString("yyyy-MM-dd") + "' where KB_ID='" + My.Settings.KB_ID + "' and Account_Number='" + SqlValue(Textbox_Account_Number.Text) + "'", connection)
-                        End If
                         Dim officer_OMI_amount As Decimal
                         LoadDB("select Officer_Monthly_Incentive as officer_OMI_amount from " + TableName2 + " where KB_ID='" + My.Settings.KB_ID + "'", dt_omi_incentive_amount, connection)
                         If IsDBNull(dt_omi_incentive_amount.Rows(0).Item("officer_OMI_amount")) Then
@@ -263,6 +262,7 @@ Partial Public Class Unit_management
                         ' This branch repeats the "No" branch's incentive lookup and insert, so
                         ' changes to one must be copied to the other.
                         ExecuteNonQuery("insert into " + TableName + "(KB_ID,Unit_Number,Account_Number,First_Name,Last_Name,Transaction_Reference_Number,Transaction_Date,Amount,Transaction_Type,Bill_Status,For_Month_Year) values ('" + My.Settings.KB_ID + "','" + SqlValue(Label_Unit_Number.Text) + "','" + SqlValue(Textbox_Account_Number.Text) + "','" + SqlValue(Textbox_First_Name.Text) + "','" + SqlValue(Textbox_Last_Name.Text) + "','" + SqlValue(Textbox_Transaction_Reference_Number_OMI.Text) + "','" + Now.ToString("yyyy-MM-dd") + "','" + CStr(officer_OMI_amount) + "','Officer Monthly Incentive','Unused','" + FirstDayOfMonth(Now).ToString("yyyy-MM-dd") + "')", connection)
+                        End If
                         ExecuteNonQuery("update " + TableName5 + " Set First_Name='" + SqlValue(Textbox_First_Name.Text) + "',Last_Name='" + SqlValue(Textbox_Last_Name.Text) + "',Mobile_Phone='" + SqlValue(Textbox_Mobile.Text) + "',Unit_Area='" + SqlValue(TextBox_Area.Text) + "',Email_Address='" + SqlValue(Textbox_Email.Text) + "',Unit_Location='" + SqlValue(TextBox_Unit_Location.Text) + "',Water_Meter_Serial_Number='" + SqlValue(Textbox_Water_Meter_Serial_Number.Text) + "',Initial_Water_Meter_Reading='" + SqlValue(TextBox_Initial_Water_Meter_Reading.Text) + "',Electricity_Meter_Serial_Number='" + SqlValue(TextBox_Electricity_Meter_Serial_Number.Text) + "',Initial_Electricity_Meter_Reading='" + SqlValue(TextBox_Initial_Electricity_Meter_Reading.Text) + "',Vehicles='" + SqlValue(TextBox_Vehicles.Text) + "',Bill_Monthly_Dues='" & SqlValue(ComboBox_Bill_MD.SelectedItem) & "',Officer='" & SqlValue(ComboBox_Officer.SelectedItem) & "',Active='" & SqlValue(ComboBox_Active.SelectedItem) & "' where KB_ID='" + My.Settings.KB_ID + "' and Account_Number='" & SqlValue(Textbox_Account_Number.Text) & "'", connection)
                     End If
                 Else

@@ -83,8 +83,7 @@ Public Class ExportTests
                    Unit_management.Show()
                    Raise(Unit_management.DataGridView_All, "OnCellClick", New DataGridViewCellEventArgs(0, 0))
                    Unit_management.view_all_tenants.PerformClick()
-                   ' The form never shows this button (Visible=False in the designer, set True only by its own handler).
-                   Raise(Unit_management.Button_Export_To_Excel_Tenant, "OnClick", EventArgs.Empty)
+                   Unit_management.Button_Export_To_Excel_Tenant.PerformClick()
                    Dim rows = Sheet()
                    Assert.Empty(Ui.Messages)
                    Assert.Equal("KB_ID,Unit_Number,Tenant_Account_Number,First_Name,Last_Name,Email_Address,Mobile_Phone,Status,Tenant_Date_Started,New_Tenant_Fee", rows(0))

@@ -55,6 +55,13 @@ Public Module Ui
                                                       done.Set()
                                                   End Sub)))
         If Not done.WaitOne(TimeSpan.FromSeconds(120)) Then
+            ' Close what the stuck test left open, so that the next test starts on a free loop.
+            host.BeginInvoke(New Action(Sub() Later(Sub()
+                                                          For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                                              f.Close()
+                                                          Next
+                                                      End Sub)))
+            done.WaitOne(TimeSpan.FromSeconds(10))
             Throw New TimeoutException("UI still busy; open forms: " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.Name & If(f.Visible, "(shown)", "")).Distinct()) & " | messages: " & String.Join(" / ", Messages))
         End If
         If failure IsNot Nothing Then Throw New Exception(failure.Message & " | messages: " & String.Join(" / ", Messages), failure)
@@ -111,6 +118,8 @@ Public Module Ui
         Dim todo As New List(Of Action)
         busy = True
         Try
+            ' A dialog shown again (the same default instance) is answered again.
+            handled.RemoveWhere(Function(f) Not f.Visible OrElse f.IsDisposed)
             For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                 If Not f.Visible OrElse handled.Contains(f) Then Continue For
                 Dim form = f
