@@ -85,6 +85,11 @@ Public Class Main
     ''' Finally, so it is reopened below.
     ''' </summary>
     Private Sub Main_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' Mono raises Load again when a property change re-creates the window (preferences' first
+        ' run sets ShowInTaskbar while the splash is still open); the sign-in runs only once.
+        Static loaded As Boolean
+        If loaded Then Return
+        loaded = True
         SplashScreen1.ShowDialog()
         Update_Number_Of_Units()
         Me.Size = New Size(665, 640)

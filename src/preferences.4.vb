@@ -313,6 +313,8 @@ Partial Public Class preferences
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
+        ' A connection of its own: the click that started this closes the shared one as soon as it returns.
+        Dim connection As New MySqlConnection(DB_Path)
 
         Cursor = Cursors.WaitCursor
 

@@ -6,6 +6,8 @@ Partial Public Class preferences
     Inherits System.Windows.Forms.Form
 
     Private Sub BackgroundWorker2_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker2.DoWork
+        ' A connection of its own: the click that started this closes the shared one as soon as it returns.
+        Dim connection As New MySqlConnection(DB_Path)
 
         Me.Cursor = Cursors.WaitCursor
 
