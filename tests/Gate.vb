@@ -19,11 +19,4 @@ Public Module Gate
         splash.TextBox_KB_Password.Text = password
         splash.Button_EnterKB.PerformClick()
     End Sub
-
-    ''' <summary>Forgets the forms' default instances, as a new start of the program would.</summary>
-    Public Sub Restart()
-        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) TypeOf x IsNot Form OrElse x.GetType().Namespace = "albelia").ToList()
-            f.Dispose()
-        Next
-    End Sub
 End Module
