@@ -41,7 +41,7 @@ Public Module Ui
                 uiThread = New Thread(AddressOf Loop_, 64 * 1024 * 1024) With {.IsBackground = True}
                 uiThread.SetApartmentState(ApartmentState.STA)
                 uiThread.Start()
-                started.WaitOne()
+                If Not started.WaitOne(TimeSpan.FromSeconds(60)) Then Throw New TimeoutException("No UI thread: is the X display (DISPLAY) up?")
             End If
         End SyncLock
         Dim failure As Exception = Nothing
