@@ -75,7 +75,7 @@ Partial Public Class Billing
     ''' <summary>
     ''' Meter readings use the same digits, backspace and period rule as the search box.
     ''' </summary>
-    Private Sub Textbox_Present_Water_Reading_keypress(sender As Object, e As KeyPressEventArgs) Handles TextBox_Present_Water_Reading.KeyPress
+    Private Sub Textbox_Present_Water_Reading_keypress(sender As Object, e As KeyPressEventArgs) Handles TextBox_Present_Water_Reading.KeyPress, TextBox_Present_Electricity_Reading.KeyPress
         e.Handled = Not (Char.IsNumber(e.KeyChar) Or Asc(e.KeyChar) = 8 Or e.KeyChar = "."c)
     End Sub
     ''' <summary>
@@ -84,22 +84,17 @@ Partial Public Class Billing
     Private Sub Textbox_Present_Water_Reading_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TextBox_Present_Water_Reading.Validating
         TextBox_Present_Water_Reading.Text = TextBox_Present_Water_Reading.Text.Replace("'", "")
     End Sub
-    Private Sub Textbox_Previous_Water_Reading_keypress(sender As Object, e As KeyPressEventArgs) Handles TextBox_Previous_Water_Reading.KeyPress
+    Private Sub Textbox_Previous_Water_Reading_keypress(sender As Object, e As KeyPressEventArgs) Handles TextBox_Previous_Water_Reading.KeyPress, TextBox_Previous_Electricity_Reading.KeyPress
         e.Handled = Not (Char.IsNumber(e.KeyChar) Or Asc(e.KeyChar) = 8 Or e.KeyChar = "."c)
     End Sub
     Private Sub Textbox_Previous_Water_Reading_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TextBox_Previous_Water_Reading.Validating
         TextBox_Previous_Water_Reading.Text = TextBox_Previous_Water_Reading.Text.Replace("'", "")
     End Sub
-    Private Sub Textbox_Present_Electricity_Reading_keypress(sender As Object, e As KeyPressEventArgs) Handles TextBox_Present_Electricity_Reading.KeyPress
-        e.Handled = Not (Char.IsNumber(e.KeyChar) Or Asc(e.KeyChar) = 8 Or e.KeyChar = "."c)
-    End Sub
-    Private Sub Textbox_Present_Electricity_Reading_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TextBox_Present_Electricity_Reading.Validating
-        TextBox_Present_Electricity_Reading.Text = TextBox_Present_Electricity_Reading.Text.Replace("'", "")
-    End Sub
-    Private Sub Textbox_Previous_Electricity_Reading_keypress(sender As Object, e As KeyPressEventArgs) Handles TextBox_Previous_Electricity_Reading.KeyPress
-        e.Handled = Not (Char.IsNumber(e.KeyChar) Or Asc(e.KeyChar) = 8 Or e.KeyChar = "."c)
-    End Sub
-    Private Sub Textbox_Previous_Electricity_Reading_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TextBox_Previous_Electricity_Reading.Validating
-        TextBox_Previous_Electricity_Reading.Text = TextBox_Previous_Electricity_Reading.Text.Replace("'", "")
+    ''' <summary>
+    ''' The electricity readings follow the water readings' rule.
+    ''' </summary>
+    Private Sub Textbox_Electricity_Reading_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles TextBox_Present_Electricity_Reading.Validating, TextBox_Previous_Electricity_Reading.Validating
+        Dim reading = DirectCast(sender, TextBox)
+        reading.Text = reading.Text.Replace("'", "")
     End Sub
 End Class

@@ -84,6 +84,16 @@ Partial Public Class Billing
 
     End Sub
     Private Sub Button_Compute_Manual_Water_Click(sender As Object, e As EventArgs) Handles Button_Compute_Water.Click
+        Compute_Meter_Bill("Water", TextBox_Present_Water_Reading, TextBox_Previous_Water_Reading, TextBox_Consumption_Water, TextBox_Rate_Water, GroupBox_Water_Bill)
+    End Sub
+    Private Sub Button_Compute_Manual_Electricity_Click(sender As Object, e As EventArgs) Handles Button_Compute_Electricity.Click
+        Compute_Meter_Bill("Electricity", TextBox_Present_Electricity_Reading, TextBox_Previous_Electricity_Reading, TextBox_Consumption_Electricity, TextBox_Rate_Electricity, GroupBox_Electricity_Bill)
+    End Sub
+    ''' <summary>
+    ''' The water or electricity bill from two readings: kind names the settings column
+    ''' (kind_Minimum) and the amount group's caption (kind bill).
+    ''' </summary>
+    Private Sub Compute_Meter_Bill(kind As String, present As TextBox, previous As TextBox, consumption_box As TextBox, rate As TextBox, readings As GroupBox)
         Me.Cursor = Cursors.WaitCursor
 
         Dim dt As New DataTable
@@ -99,24 +109,24 @@ Partial Public Class Billing
 
             ' Read as Integer from the first settings row for this KB_ID. With no row the indexing
             ' throws and the catch reports it.
-            Dim Water_Minimum As Integer = dt2.Rows(0)("Water_Minimum") 'Integer
+            Dim Minimum As Integer = dt2.Rows(0)(kind & "_Minimum") 'Integer
 
             Dim Consumption As Decimal
 
             ' CInt rounds a fractional reading to the nearest whole number, halves to even, and
             ' throws on non-numeric text, which the catch reports.
-            If CInt(TextBox_Present_Water_Reading.Text) >= CInt(TextBox_Previous_Water_Reading.Text) Then
+            If CInt(present.Text) >= CInt(previous.Text) Then
 
-                Consumption = CInt(TextBox_Present_Water_Reading.Text) - CInt(TextBox_Previous_Water_Reading.Text)
+                Consumption = CInt(present.Text) - CInt(previous.Text)
 
-                TextBox_Consumption_Water.Text = Consumption.ToString()
+                consumption_box.Text = Consumption.ToString()
 
                 ' Below the minimum the minimum is billed instead. Readings 120 to 125 at rate 25
                 ' give 125, so a minimum of 200 bills 200. Readings 120 to 135 give 375, which is
                 ' billed as is.
-                If Consumption * CDec(TextBox_Rate_Water.Text) >= Water_Minimum Then
+                If Consumption * CDec(rate.Text) >= Minimum Then
 
-                    Dim Amount As Decimal = Consumption * CDec(TextBox_Rate_Water.Text)
+                    Dim Amount As Decimal = Consumption * CDec(rate.Text)
 
                     Button_Bill_Manual.Visible = True
                     Button_Cancel.Visible = False
@@ -125,16 +135,16 @@ Partial Public Class Billing
 
                     ' Disabling the reading group stops the inputs from changing after the amount
                     ' is shown.
-                    GroupBox_Water_Bill.Enabled = False
+                    readings.Enabled = False
 
                 Else
                     Button_Bill_Manual.Visible = True
                     Label_Minimum.Visible = True
                     Button_Cancel.Visible = False
 
-                    Textbox_Amount.Text = Water_Minimum.ToString
+                    Textbox_Amount.Text = Minimum.ToString
 
-                    GroupBox_Water_Bill.Enabled = False
+                    readings.Enabled = False
 
                 End If
 
@@ -142,12 +152,12 @@ Partial Public Class Billing
                 ' The Bill button sits in this group; Button_Cancel_Click goes by its caption.
                 GroupBox_Amount.Visible = True
                 GroupBox_Amount.Enabled = True
-                GroupBox_Amount.Text = "Water bill"
+                GroupBox_Amount.Text = kind & " bill"
 
             Else
                 Me.Cursor = Cursors.Default
-                MsgBox("Enter Present Water Meter Reading higher than Or equal To " & TextBox_Previous_Water_Reading.Text.ToString(), vbInformation, "AlbeLia®")
-                TextBox_Present_Water_Reading.Focus()
+                MsgBox("Enter Present " & kind & " Meter Reading higher than Or equal To " & previous.Text.ToString(), vbInformation, "AlbeLia®")
+                present.Focus()
 
             End If
 
@@ -172,90 +182,6 @@ Partial Public Class Billing
 
         Finally
             dt.Dispose()
-            connection.Close()
-        End Try
-
-        Me.Cursor = Cursors.Default
-
-    End Sub
-    ''' <summary>
-    ''' The electricity twin of the water compute: same rules, with the electricity readings, rate,
-    ''' minimum and group.
-    ''' </summary>
-    Private Sub Button_Compute_Manual_Electricity_Click(sender As Object, e As EventArgs) Handles Button_Compute_Electricity.Click
-        Me.Cursor = Cursors.WaitCursor
-
-        Dim dt2 As New DataTable
-
-        Try
-            If connection.State = ConnectionState.Closed Then
-                connection.Open()
-            End If
-
-            LoadDB("Select * from " & TableName2 & " where KB_ID='" & My.Settings.KB_ID & "'", dt2, connection)
-
-            Dim Electricity_Minimum As Integer = dt2.Rows(0)("Electricity_Minimum")
-
-            Dim Consumption As Decimal
-
-            If CInt(TextBox_Present_Electricity_Reading.Text) >= CInt(TextBox_Previous_Electricity_Reading.Text) Then
-
-                Consumption = CInt(TextBox_Present_Electricity_Reading.Text) - CInt(TextBox_Previous_Electricity_Reading.Text)
-
-                TextBox_Consumption_Electricity.Text = Consumption.ToString()
-
-                If Consumption * CDec(TextBox_Rate_Electricity.Text) >= Electricity_Minimum Then
-
-                    Dim Amount As Decimal = Consumption * CDec(TextBox_Rate_Electricity.Text)
-
-                    Button_Bill_Manual.Visible = True
-                    Button_Cancel.Visible = False
-
-                    Textbox_Amount.Text = Amount.ToString()
-
-                    GroupBox_Electricity_Bill.Enabled = False
-
-                Else
-                    Button_Bill_Manual.Visible = True
-                    Label_Minimum.Visible = True
-                    Button_Cancel.Visible = False
-
-                    Textbox_Amount.Text = Electricity_Minimum.ToString
-
-                    GroupBox_Electricity_Bill.Enabled = False
-
-                End If
-
-                GroupBox_Bill_Type.Enabled = False
-                GroupBox_Amount.Visible = True
-                GroupBox_Amount.Enabled = True
-                GroupBox_Amount.Text = "Electricity bill"
-
-            Else
-                Me.Cursor = Cursors.Default
-                MsgBox("Enter Present Electricity Meter Reading higher than Or equal To " & TextBox_Previous_Electricity_Reading.Text.ToString(), vbInformation, "AlbeLia®")
-                TextBox_Present_Electricity_Reading.Focus()
-
-            End If
-
-            If Button_Cancel.Visible = True Then
-
-                Me.AcceptButton = Button_Cancel
-
-            ElseIf Button_Cancel.Visible = False Then
-
-                Me.AcceptButton = Button_Bill_Manual
-
-            End If
-
-        Catch ex As Exception
-            Me.Cursor = Cursors.Default
-            MsgBox(ex.Message & " Checking your internet connection may solve the problem.", vbExclamation, "AlbeLia®")
-            connection.Close()
-            Exit Sub
-
-        Finally
-            dt2.Dispose()
             connection.Close()
         End Try
 
