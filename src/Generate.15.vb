@@ -260,7 +260,7 @@ Partial Public Class Generate
         Next
 
         Text = "Generate (AlbeLia®) - Membership Fee Bill"
-        TextBox_To_Notepad.Text = "New Tenant Fee Bill"
+        TextBox_To_Notepad.Text = "Membership Fee Bill"
 
         Email_BS_hide()
         Email_memo_hide()

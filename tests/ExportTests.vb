@@ -154,6 +154,12 @@ Public Class ExportTests
                    Assert.Contains("Account Number: " & vbTab & vbTab & vbTab & "A" & kb, text)
                    Assert.Equal(Generate.TextBox_Log.Text & Environment.NewLine, text)
                    File.Delete(opened(0))
+                   File.Delete(Path.Combine(folder, "notepad.txt"))
+                   Generate.Button_MFB.PerformClick()
+                   Generate.Button_Export_To_Notepad.PerformClick()
+                   opened = Logged("notepad.txt")
+                   Assert.EndsWith("Membership Fee Bill.txt", opened(0))
+                   File.Delete(opened(0))
                    Generate.Close()
                End Sub)
     End Sub
