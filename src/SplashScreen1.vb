@@ -806,7 +806,7 @@ Public NotInheritable Class SplashScreen1
                 ExecuteNonQuerySafe("insert into " & TableName2 & "(KB_ID,email_address,Password) values (@p0,@p1,@p2)", Textbox_KB_ID.Text, TextBox_Enter_Email.Text, TextBox_PW.Text)
                 MsgBox("We have sent your new AlbeLia® Password to " & TextBox_Enter_Email.Text.ToString() & ", kindly check it out, AlbeLia® will restart for you to log-in again.", vbInformation, "AlbeLia®")
                 Application.Restart()
-                Return
+                Environment.Exit(0)
             Catch ex As Exception
                 MsgBox(ex.Message & " Checking your internet connection may solve the problem.", vbExclamation, "AlbeLia®")
                 Button_Verify.Enabled = True
