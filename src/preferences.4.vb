@@ -316,7 +316,7 @@ Partial Public Class preferences
         ' A connection of its own: the click that started this closes the shared one as soon as it returns.
         Dim connection As New MySqlConnection(DB_Path)
 
-        Cursor = Cursors.WaitCursor
+        Invoke(Sub() Cursor = Cursors.WaitCursor)
 
         Try
 
@@ -332,7 +332,7 @@ Partial Public Class preferences
                 ' from 1 to 100.
                 Dim ProgressBar1Value As Integer = CInt(Unit_Number / 100 * 100)
 
-                ProgressBar1.Value = ProgressBar1Value
+                Invoke(Sub() ProgressBar1.Value = ProgressBar1Value)
 
                 ' Each unit number gets one row here and one in TableName6 under the same KB_ID,
                 ' so a full run writes 200 rows.
@@ -348,20 +348,20 @@ Partial Public Class preferences
 
 
             'Save Activity Logs
-            ExecuteNonQuery("insert into " + TableName4 + " (KB_ID, Log_Date, Log) values ('" + MySqlHelper.EscapeString(My.Settings.KB_ID) + "','" + Date.Now.ToString("yyyy-MM-dd HH:mm:ss") + "','" + MySqlHelper.EscapeString(TextBox_Log.Text) + "')", connection)
+            ExecuteNonQuery("insert into " + TableName4 + " (KB_ID, Log_Date, Log) values ('" + MySqlHelper.EscapeString(My.Settings.KB_ID) + "','" + Date.Now.ToString("yyyy-MM-dd HH:mm:ss") + "','" + MySqlHelper.EscapeString(Invoke(Function() TextBox_Log.Text)) + "')", connection)
 
             ' Cleared after the insert so this text is not saved again with the next log entry.
-            TextBox_Log.Clear()
+            Invoke(Sub() TextBox_Log.Clear())
 
-            Label_Connecting.Visible = False
+            Invoke(Sub() Label_Connecting.Visible = False)
 
-            Cursor = Cursors.Default
+            Invoke(Sub() Cursor = Cursors.Default)
 
         Catch ex As Exception
 
-            Cursor = Cursors.Default
+            Invoke(Sub() Cursor = Cursors.Default)
 
-            MsgBox(ex.Message + " Checking your internet connection may solve the problem.", MsgBoxStyle.Exclamation, "AlbeLia®")
+            Invoke(Sub() MsgBox(ex.Message + " Checking your internet connection may solve the problem.", MsgBoxStyle.Exclamation, "AlbeLia®"))
 
 
             connection.Close()
@@ -373,7 +373,7 @@ Partial Public Class preferences
             connection.Close()
         End Try
 
-        Cursor = Cursors.Default
+        Invoke(Sub() Cursor = Cursors.Default)
 
     End Sub
 

@@ -9,7 +9,7 @@ Partial Public Class preferences
         ' A connection of its own: the click that started this closes the shared one as soon as it returns.
         Dim connection As New MySqlConnection(DB_Path)
 
-        Me.Cursor = Cursors.WaitCursor
+        Invoke(Sub() Me.Cursor = Cursors.WaitCursor)
 
         Dim package As New DataTable
         Dim existing_unit As New DataTable
@@ -42,7 +42,7 @@ Partial Public Class preferences
                     ' The percentage is taken against the whole package, not just the units being
                     ' added. Unit 4 of 5 gives 80.
                     Dim ProgPercent As Integer = (ctr / package.Rows(0)("package_unit_count")) * 100
-                    ProgressBar1.Value = ProgPercent
+                    Invoke(Sub() ProgressBar1.Value = ProgPercent)
 
                     'Insert unit monitoring records
                     If connection.State = ConnectionState.Closed Then
@@ -74,21 +74,21 @@ Partial Public Class preferences
                     log_command.Parameters.AddWithValue("@KB_ID", My.Settings.KB_ID)
                     ' Log_Date is sent as local time text in yyyy-MM-dd HH:mm:ss form.
                     log_command.Parameters.AddWithValue("@Log_Date", DateTime.Now().ToString("yyyy-MM-dd HH:mm:ss"))
-                    log_command.Parameters.AddWithValue("@Log", TextBox_Log.Text)
+                    log_command.Parameters.AddWithValue("@Log", Invoke(Function() TextBox_Log.Text))
                     log_command.ExecuteNonQuery()
                 End Using
                 ' Clearing after saving keeps this text out of the next stored entry.
-                TextBox_Log.Clear()
+                Invoke(Sub() TextBox_Log.Clear())
 
             End If
 
-            Label_Connecting.Visible = False
+            Invoke(Sub() Label_Connecting.Visible = False)
 
-            Me.Cursor = Cursors.Default
+            Invoke(Sub() Me.Cursor = Cursors.Default)
 
         Catch ex As Exception
-            Me.Cursor = Cursors.Default
-            MsgBox(ex.Message & " " & "Checking your internet connection may solve the problem.", MsgBoxStyle.Exclamation, "AlbeLia®")
+            Invoke(Sub() Me.Cursor = Cursors.Default)
+            Invoke(Sub() MsgBox(ex.Message & " " & "Checking your internet connection may solve the problem.", MsgBoxStyle.Exclamation, "AlbeLia®"))
             connection.Close()
             Exit Sub
         Finally
@@ -99,7 +99,7 @@ Partial Public Class preferences
             connection.Close()
         End Try
 
-        Me.Cursor = Cursors.Default
+        Invoke(Sub() Me.Cursor = Cursors.Default)
 
     End Sub
 
