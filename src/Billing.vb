@@ -156,6 +156,7 @@ Partial Public Class Billing
 
     Private Sub Button_Random_Click(sender As Object, e As EventArgs) Handles Button_Random.Click
         Dim reference As String
+        Dim draw As New Random()
         Try
             If connection.State = ConnectionState.Closed Then connection.Open()
             Using cmd As New MySqlCommand("Select count(*) from " & TableName & " where KB_ID=@kb and Account_Number=@acct and Transaction_Reference_Number=@trn", connection)
@@ -164,7 +165,7 @@ Partial Public Class Billing
                 cmd.Parameters.AddWithValue("@trn", "")
                 ' A reference already used for this account is drawn again.
                 Do
-                    reference = New Random().Next(1, 999999999).ToString.PadLeft(9, "0")
+                    reference = draw.Next(1, 999999999).ToString.PadLeft(9, "0")
                     cmd.Parameters("@trn").Value = reference
                 Loop While CInt(cmd.ExecuteScalar()) > 0
             End Using
