@@ -58,13 +58,14 @@ Partial Public Class Billing
     ''' branch, so Handled stays False and deleting always works.
     ''' </summary>
     Private Sub Textbox_Amount_keypress(sender As Object, e As KeyPressEventArgs) Handles Textbox_Amount.KeyPress
+        Dim newText As String = Textbox_Amount.Text.Remove(Textbox_Amount.SelectionStart, Textbox_Amount.SelectionLength).Insert(Textbox_Amount.SelectionStart, e.KeyChar.ToString())
         If Not (e.KeyChar = Chr(8)) And Not (Char.IsDigit(e.KeyChar)) And Not (e.KeyChar = ".") Then
             e.Handled = True
-        ElseIf e.KeyChar = "." And Textbox_Amount.Text.IndexOf(".") <> -1 Then
+        ElseIf e.KeyChar = "." And newText.IndexOf(".") <> newText.LastIndexOf(".") Then
             e.Handled = True
         ElseIf e.KeyChar = "." Then
             e.Handled = False
-        ElseIf Char.IsDigit(e.KeyChar) AndAlso Textbox_Amount.Text.IndexOf(".") <> -1 AndAlso Textbox_Amount.Text.Length >= Textbox_Amount.Text.IndexOf(".") + 3 Then
+        ElseIf Char.IsDigit(e.KeyChar) AndAlso newText.IndexOf(".") <> -1 AndAlso newText.Length > newText.IndexOf(".") + 3 Then
             e.Handled = True
         End If
     End Sub
