@@ -99,11 +99,13 @@ Public Class Emailus
 
         Try
             If Me.TextBox_Subject.Text = String.Empty Then
+                Cursor = Cursors.Default
                 MsgBox(prompt:="Please fill-in the subject.", buttons:=MsgBoxStyle.Information, title:="AlbeLia®")
                 Me.TextBox_Subject.Focus()
                 Exit Sub
             Else
                 If Me.RichTextBox_Content.Text = String.Empty Then
+                    Cursor = Cursors.Default
                     MsgBox(prompt:="Please fill-in the message.", buttons:=MsgBoxStyle.Information, title:="AlbeLia®")
                     Me.RichTextBox_Content.Focus()
                     Exit Sub
@@ -177,6 +179,7 @@ Public Class Emailus
                 Call GenerateCaptcha()
 
                 Call Captcha_show()
+                Me.AcceptButton = Button_Captcha
 
                 Me.TextBox_Captcha.Clear()
 
