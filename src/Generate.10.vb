@@ -191,7 +191,7 @@ Partial Public Class Generate
                         End If
 
                         'Advance Payment
-                        LoadDB("Select Amount as advance_payment from " & TableName & " where KB_ID='" & Sql_Value(My.Settings.KB_ID) & "' and Account_Number='" & Sql_Value(Account_Number) & "' and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dt_advance_payment, connection)
+                        LoadDB("Select sum(Amount) as advance_payment from " & TableName & " where KB_ID='" & Sql_Value(My.Settings.KB_ID) & "' and Account_Number='" & Sql_Value(Account_Number) & "' and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dt_advance_payment, connection)
                         If dt_advance_payment.Rows.Count > 0 Then
                             If IsDBNull(dt_advance_payment.Rows(0)("advance_payment")) Then
                                 Dim zero As Decimal
