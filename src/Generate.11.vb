@@ -90,6 +90,10 @@ Partial Public Class Generate
                                 ' reference number from Textbox_Transaction_Reference_Number after
                                 ' this call.
                                 Call Button_Random_Click(sender, e)
+                                ' The bill, its log row and the month update are committed
+                                ' together; if the run stops before the commit, closing the
+                                ' connection rolls all of them back.
+                                Dim transaction As MySqlTransaction = connection.BeginTransaction()
                                 ' Fixed dues bill every unit the same Monthly_Dues amount
                                 ' regardless of area.
                                 If dt_kba.Rows(0)("Monthly_Dues_Fixed_Amount").ToString = "Yes" Then
@@ -116,6 +120,7 @@ Partial Public Class Generate
                                     TextBox1_Log.Clear()
                                     ExecuteNonQuery("update " & TableName1 & " set Previous_Month_Year_MD='" & FirstDayOfMonth(dt_monthly_bills.Rows(0)("present_billing_monthMD").ToString).ToString("yyyy-MM-dd") & "' where KB_ID='" & MySqlHelper.EscapeString(My.Settings.KB_ID) & "' and Account_Number='" & MySqlHelper.EscapeString(dt_units.Rows(i)("Account_Number").ToString) & "'", connection)
                                 End If
+                                transaction.Commit()
                             End If
                             ' Reset empties the table before the next account's query, so Rows(0)
                             ' never still holds the previous account's row.
