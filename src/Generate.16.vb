@@ -379,7 +379,7 @@ Partial Public Class Generate
                         End If
                         gross_income += amount
 
-                        Log(CDate(dt.Rows(i).Item("Transaction_Date").ToString).ToString("yyyy-MM-dd") & " " & vbTab & dt.Rows(i).Item("Transaction_Reference_Number").ToString & vbTab & FormatNumber(dt.Rows(i).Item("Amount").ToString, 2).PadLeft(14) & Chr(9) & dt.Rows(i).Item("Particulars").ToString)
+                        Log(CDate(dt.Rows(i).Item("Transaction_Date").ToString).ToString("yyyy-MM-dd") & " " & vbTab & dt.Rows(i).Item("Transaction_Reference_Number").ToString & vbTab & FormatNumber(amount, 2).PadLeft(14) & Chr(9) & dt.Rows(i).Item("Particulars").ToString)
 
                     Next
                 End If
@@ -398,9 +398,9 @@ Partial Public Class Generate
                         ' When For_Month_Year is set, the line shows that month as yyyy-MM in
                         ' place of Particulars.
                         If IsDBNull(dt4.Rows(j).Item("For_Month_Year")) Then
-                            Log(CDate(dt4.Rows(j).Item("Transaction_Date_Paid").ToString).ToString("yyyy-MM-dd") & " " & vbTab & dt4.Rows(j).Item("Transaction_Reference_Number").ToString & vbTab & FormatNumber(dt4.Rows(j).Item("Amount").ToString, 2).PadLeft(14) & Chr(9) & dt4.Rows(j).Item("Transaction_Type").ToString & " payment from Unit No. " & dt4.Rows(j).Item("Unit_Number").ToString & " " & dt4.Rows(j).Item("Particulars").ToString)
+                            Log(CDate(dt4.Rows(j).Item("Transaction_Date_Paid").ToString).ToString("yyyy-MM-dd") & " " & vbTab & dt4.Rows(j).Item("Transaction_Reference_Number").ToString & vbTab & FormatNumber(amount, 2).PadLeft(14) & Chr(9) & dt4.Rows(j).Item("Transaction_Type").ToString & " payment from Unit No. " & dt4.Rows(j).Item("Unit_Number").ToString & " " & dt4.Rows(j).Item("Particulars").ToString)
                         Else
-                            Log(CDate(dt4.Rows(j).Item("Transaction_Date_Paid").ToString).ToString("yyyy-MM-dd") & " " & vbTab & dt4.Rows(j).Item("Transaction_Reference_Number").ToString & vbTab & FormatNumber(dt4.Rows(j).Item("Amount").ToString, 2).PadLeft(14) & Chr(9) & FirstDayOfMonth(CDate(dt4.Rows(j).Item("For_Month_Year").ToString)).ToString("yyyy-MM") & " " & dt4.Rows(j).Item("Transaction_Type").ToString & " payment from Unit No. " & dt4.Rows(j).Item("Unit_Number").ToString)
+                            Log(CDate(dt4.Rows(j).Item("Transaction_Date_Paid").ToString).ToString("yyyy-MM-dd") & " " & vbTab & dt4.Rows(j).Item("Transaction_Reference_Number").ToString & vbTab & FormatNumber(amount, 2).PadLeft(14) & Chr(9) & FirstDayOfMonth(CDate(dt4.Rows(j).Item("For_Month_Year").ToString)).ToString("yyyy-MM") & " " & dt4.Rows(j).Item("Transaction_Type").ToString & " payment from Unit No. " & dt4.Rows(j).Item("Unit_Number").ToString)
                         End If
 
                     Next
