@@ -157,11 +157,9 @@ Partial Public Class Generate
                                     End If
                                 Case "Parking Fee bill"
                                     If dt_hoa.Rows(0).Item("Parking_Bill").ToString = "Yes" Then
-                                        ' Rows(0) needs at least one vehicles row for the account.
-                                        ' With none, this throws and the whole run ends in the
-                                        ' Catch. When the count is 0, the parking line is left out
-                                        ' entirely.
-                                        If CDec(dt_vehicles.Rows(0).Item("Vehicles")) > 0 Then
+                                        ' With no vehicles row for the account, an empty count or
+                                        ' a count of 0, the parking line is left out entirely.
+                                        If dt_vehicles.Rows.Count > 0 AndAlso dt_vehicles.Rows(0).Item("Vehicles").ToString <> "" AndAlso CDec(dt_vehicles.Rows(0).Item("Vehicles")) > 0 Then
                                             Log(DateTimePickerTD.Value.ToString("yyyy-MM-dd").ToString & Chr(9) & dt_unpaid_bill.Rows(KB_row).Item("Transaction_Reference_Number").ToString & Chr(9) & String.Format("{0,14}", FormatNumber(dt_unpaid_bill.Rows(KB_row).Item("Amount"), 2)) & Chr(9) & Chr(9) & dt_unpaid_bill.Rows(KB_row).Item("Transaction_Type").ToString & " : (see details below)")
                                             Log(Chr(9) & Chr(9) & "No. of vehicles = " & dt_vehicles.Rows(0).Item("Vehicles").ToString)
                                             Log(Chr(9) & Chr(9) & "Monthly Parking Fee per vehicle = " & dt_hoa.Rows(0).Item("Parking_Fee_Per_Vehicle").ToString)
@@ -201,9 +199,9 @@ Partial Public Class Generate
                             TextBox_Total_Unpaid.Text = dblTotal_unpaid_0.ToString("n2")
                         End If
 
-                        ' Only the first matching unused advance-payment row is shown, and it is
-                        ' the value subtracted in the balance.
-                        FillTable("Select Amount as advance_payment from " & TableName & " where KB_ID=@KB_ID and Account_Number=@Account_Number and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dt_advance_payment, connection, New MySqlParameter("@KB_ID", My.Settings.KB_ID), New MySqlParameter("@Account_Number", Account_Number))
+                        ' The total of all unused advance-payment rows is shown, and it is the
+                        ' value subtracted in the balance.
+                        FillTable("Select sum(Amount) as advance_payment from " & TableName & " where KB_ID=@KB_ID and Account_Number=@Account_Number and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dt_advance_payment, connection, New MySqlParameter("@KB_ID", My.Settings.KB_ID), New MySqlParameter("@Account_Number", Account_Number))
                         If dt_advance_payment.Rows.Count > 0 Then
                             If IsDBNull(dt_advance_payment.Rows(0).Item("advance_payment")) Then
                                 Dim dblTotal0 As Decimal = 0
