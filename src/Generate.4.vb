@@ -160,9 +160,9 @@ Partial Public Class Generate
                             Dim total_unpaid As Decimal = 0.0
                             TextBox_Total_Unpaid.Text = total_unpaid.ToString("n2")
                         End If
-                        ' Only the first returned row is read. Any further Unused advance payment
-                        ' rows for the account do not enter the balance.
-                        LoadDB("Select Amount as advance_payment from " & TableName & " where KB_ID='" & MySqlHelper.EscapeString(My.Settings.KB_ID) & "' and Account_Number='" & MySqlHelper.EscapeString(account_number) & "' and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dt5, connection)
+                        ' All Unused advance payment rows for the account are summed into one
+                        ' returned row, which enters the balance.
+                        LoadDB("Select sum(Amount) as advance_payment from " & TableName & " where KB_ID='" & MySqlHelper.EscapeString(My.Settings.KB_ID) & "' and Account_Number='" & MySqlHelper.EscapeString(account_number) & "' and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dt5, connection)
                         If dt5.Rows.Count > 0 Then
                             If IsDBNull(dt5.Rows(0).Item("advance_payment")) Then
                                 Dim advance_payment As Decimal = 0.0
