@@ -433,12 +433,14 @@ Partial Public Class Generate
                     '' selection of advance payment unused:
                     LoadDB("Select Amount as advance_payment from " + TableName + " where KB_ID='" + MySqlHelper.EscapeString(My.Settings.KB_ID) + "' and Account_Number='" + MySqlHelper.EscapeString(account_number) + "' and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dt_ledger, connection)
 
-                    ' Only the first unused advance payment row is subtracted. Any further unused
-                    ' rows for the same account are not counted.
+                    ' Every unused advance payment row of the account is added up and
+                    ' subtracted.
                     advance_payment = 0
 
                     If dt_ledger.Rows.Count > 0 Then
-                        advance_payment = dt_ledger.Rows(0).Item("advance_payment")
+                        For k As Integer = 0 To dt_ledger.Rows.Count - 1
+                            advance_payment += dt_ledger.Rows(k).Item("advance_payment")
+                        Next
                     Else
                         advance_payment = 0
                     End If
