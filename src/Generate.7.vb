@@ -176,6 +176,7 @@ Partial Public Class Generate
                 ' One amount variable is shared by all four loops. Every iteration assigns it
                 ' before adding it, so no value carries over between rows or tables.
                 Dim amount As Decimal
+                Dim listed As Integer
                 If DT_Expenses.Rows.Count > 0 Then
                     For i = 0 To DT_Expenses.Rows.Count - 1
                         ' A null Amount adds nothing to the total.
@@ -185,6 +186,7 @@ Partial Public Class Generate
                             amount = CDec(DT_Expenses.Rows(i)("Amount"))
                         End If
                         total = total + amount
+                        listed += 1
                         ' Without For_Month_Year the Remarks text follows the particulars.
                         ' Otherwise the month is shown as yyyy-MM, so the day returned by
                         ' FirstDayOfMonth never appears.
@@ -194,12 +196,12 @@ Partial Public Class Generate
                             ' yyyy-MM-dd.
                             Log(CDate(DT_Expenses.Rows(i)("Transaction_Date").ToString).ToString("yyyy-MM-dd") _
                                 + " " + Chr(9) + DT_Expenses.Rows(i)("Transaction_Reference_Number").ToString _
-                                + Chr(9) + String.Format("{0,14}", FormatNumber(DT_Expenses.Rows(i)("Amount").ToString, 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)) _
+                                + Chr(9) + String.Format("{0,14}", FormatNumber(amount, 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)) _
                                 + Chr(9) + DT_Expenses.Rows(i)("Particulars").ToString + " : " + DT_Expenses.Rows(i)("Remarks").ToString)
                         Else
                             Log(CDate(DT_Expenses.Rows(i)("Transaction_Date").ToString).ToString("yyyy-MM-dd") _
                                 + " " + Chr(9) + DT_Expenses.Rows(i)("Transaction_Reference_Number").ToString _
-                                + Chr(9) + String.Format("{0,14}", FormatNumber(DT_Expenses.Rows(i)("Amount").ToString, 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)) _
+                                + Chr(9) + String.Format("{0,14}", FormatNumber(amount, 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)) _
                                 + Chr(9) + DT_Expenses.Rows(i)("Particulars").ToString + " : " + FirstDayOfMonth(CDate(DT_Expenses.Rows(i)("For_Month_Year").ToString)).ToString("yyyy-MM"))
                         End If
                     Next
@@ -217,9 +219,10 @@ Partial Public Class Generate
                                 amount = CDec(DT_Discount.Rows(i)("Amount"))
                             End If
                             total = total + amount
+                            listed += 1
                             Log(CDate(DT_Discount.Rows(i)("Transaction_Date_Used").ToString).ToString("yyyy-MM-dd") _
                                 + " " + Chr(9) + DT_Discount.Rows(i)("Transaction_Reference_Number").ToString _
-                                + Chr(9) + String.Format("{0,14}", FormatNumber(DT_Discount.Rows(i)("Amount").ToString, 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)) _
+                                + Chr(9) + String.Format("{0,14}", FormatNumber(amount, 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)) _
                                 + Chr(9) + DT_Discount.Rows(i)("Transaction_Type").ToString + " : " + DT_Discount.Rows(i)("Payment_Reference").ToString _
                                 + " : Unit No. " + DT_Discount.Rows(i)("Unit_Number").ToString)
                         End If
@@ -236,9 +239,10 @@ Partial Public Class Generate
                                 amount = CDec(DT_Incentives.Rows(i)("Amount"))
                             End If
                             total = total + amount
+                            listed += 1
                             Log(CDate(DT_Incentives.Rows(i)("Transaction_Date_Used").ToString).ToString("yyyy-MM-dd") _
                                 + " " + Chr(9) + DT_Incentives.Rows(i)("Transaction_Reference_Number").ToString _
-                                + Chr(9) + String.Format("{0,14}", FormatNumber(DT_Incentives.Rows(i)("Amount").ToString, 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)) _
+                                + Chr(9) + String.Format("{0,14}", FormatNumber(amount, 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)) _
                                 + Chr(9) + DT_Incentives.Rows(i)("Transaction_Type").ToString + " : " + FirstDayOfMonth(CDate(DT_Incentives.Rows(i)("For_Month_Year").ToString)).ToString("yyyy-MM") _
                                 + " : " + DT_Incentives.Rows(i)("Payment_Reference").ToString _
                                 + " : Unit No. " + DT_Incentives.Rows(i)("Unit_Number").ToString)
@@ -256,19 +260,20 @@ Partial Public Class Generate
                                 amount = CDec(DT_Advance.Rows(i)("Amount"))
                             End If
                             total = total + amount
+                            listed += 1
                             Log(CDate(DT_Advance.Rows(i)("Transaction_Date_Used").ToString).ToString("yyyy-MM-dd") _
                                 + " " + Chr(9) + DT_Advance.Rows(i)("Transaction_Reference_Number").ToString _
-                                + Chr(9) + String.Format("{0,14}", FormatNumber(DT_Advance.Rows(i)("Amount").ToString, 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)) _
+                                + Chr(9) + String.Format("{0,14}", FormatNumber(amount, 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)) _
                                 + Chr(9) + DT_Advance.Rows(i)("Transaction_Type").ToString + " : " + DT_Advance.Rows(i)("Payment_Reference").ToString _
                                 + " : Unit No. " + DT_Advance.Rows(i)("Unit_Number").ToString)
                         End If
                     Next
                 End If
 
-                ' The "no record" line depends on the total, not on how many rows were listed.
+                ' The "no record" line depends on how many rows were listed, not on the total.
                 ' Rows whose amounts cancel out, such as 150.00 and -150.00, or rows that are all
-                ' null, are printed and then followed by this line instead of a total.
-                If total = 0 Then
+                ' null, are printed and then followed by their total.
+                If listed = 0 Then
                     Log("---No available record in this particular period.---")
                 Else
                     Log(" ")
