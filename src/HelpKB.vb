@@ -497,9 +497,10 @@ Public Class HelpKB
         TextBoxSearch.Clear()
         ' Set here as well because clearing a box that is already empty raises no TextChanged.
         Button_Search_Help.Enabled = False
-        ' If Introduction is already selected, AfterSelect does not fire. The placeholder text
-        ' written by TextChanged then stays instead of the Introduction text.
+        ' If Introduction is already selected, AfterSelect does not fire, so the handler is called
+        ' directly to replace the placeholder text written by TextChanged.
         TreeView_Help.SelectedNode = TreeView_Help.Nodes(0)
+        TreeView_Help_AfterSelect(TreeView_Help, New TreeViewEventArgs(TreeView_Help.Nodes(0)))
     End Sub
 
     ''' <summary>
