@@ -26,7 +26,7 @@ Public Class LoginFormAdmin
 
             LoadDB("select Password from " & TableName2 & " where KB_ID='" & My.Settings.KB_ID & "'", db_password, connection)
 
-            If PasswordTextBox.Text = db_password.Rows(0)("Password").ToString Then
+            If db_password.Rows.Count > 0 AndAlso PasswordTextBox.Text = db_password.Rows(0)("Password").ToString Then
                 Log("Preferences data were accessed.")
 
                 ExecuteNonQuery("insert into " & TableName4 & " (KB_ID, Log_Date, Log) values ('" & My.Settings.KB_ID & "','" &
