@@ -75,9 +75,9 @@ Public Class Logs
         Dim table_Log As New DataTable
         Try
             If connection.State = ConnectionState.Closed Then connection.Open()
-            ' EscapeString only escapes quoting, so % and _ still act as LIKE wildcards; an
-            ' underscore typed in the box (allowed at 124) matches any single character.
-            LoadDB("select Log_Date,Log from " & TableName4 & " where Log like '%" & MySqlHelper.EscapeString(TextBoxSearch.Text) & "%' and KB_ID='" & My.Settings.KB_ID & "' order by Log_Date", table_Log, connection)
+            ' EscapeString only escapes quoting, so % and _ are escaped for LIKE beforehand; an
+            ' underscore typed in the box (allowed at 124) matches only itself.
+            LoadDB("select Log_Date,Log from " & TableName4 & " where Log like '%" & MySqlHelper.EscapeString(TextBoxSearch.Text.Replace("%", "\%").Replace("_", "\_")) & "%' and KB_ID='" & My.Settings.KB_ID & "' order by Log_Date", table_Log, connection)
             ' On no match the grid keeps its previous rows and only a message is shown.
             If table_Log.Rows.Count > 0 Then
                 DataGridViewLog.DataSource = Nothing
