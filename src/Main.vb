@@ -214,7 +214,7 @@ Public Class Main
                         ExecuteCommand("insert into " & TableName5 & " (KB_ID,Unit_Number) values (@p0,@p1)", My.Settings.KB_ID, counter.ToString)
                         ExecuteCommand("insert into " & TableName6 & " (KB_ID,Unit_Number) values (@p0,@p1)", My.Settings.KB_ID, counter.ToString)
                     Next
-                    Log("Number of units generated up to " + datatable1.Rows(0).Item("package_unit_count"))
+                    Log("Number of units generated up to " & datatable1.Rows(0).Item("package_unit_count").ToString)
                     ' The whole TextBox_log text becomes one log row. Clearing it afterwards keeps
                     ' this line out of the next entry.
                     ExecuteCommand("insert into " & TableName4 & " (KB_ID, Log_Date, Log) values (@p0,@p1,@p2)", My.Settings.KB_ID, DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss"), TextBox_log.Text)
@@ -246,19 +246,21 @@ Public Class Main
                 If (File.Exists(icoName)) Then
                     Dim parent As String = _
                         "Software\Microsoft\Windows\CurrentVersion\Uninstall"
-                    Dim parentKey As RegistryKey = _
+                    Using parentKey As RegistryKey = _
                         Registry.CurrentUser.OpenSubKey(parent)
-                    If (parentKey IsNot Nothing) Then
-                        For Each keyName As String In parentKey.GetSubKeyNames()
-                            Dim key As RegistryKey = parentKey.OpenSubKey(keyName, True)
-                            Dim displayName As Object = key.GetValue("DisplayName")
-                            If (displayName IsNot Nothing _
-                              AndAlso displayName.ToString = "AlbeLia®") Then
-                                key.SetValue("DisplayIcon", icoName)
-                                Exit For
-                            End If
-                        Next keyName
-                    End If
+                        If (parentKey IsNot Nothing) Then
+                            For Each keyName As String In parentKey.GetSubKeyNames()
+                                Using key As RegistryKey = parentKey.OpenSubKey(keyName, True)
+                                    Dim displayName As Object = key.GetValue("DisplayName")
+                                    If (displayName IsNot Nothing _
+                                      AndAlso displayName.ToString = "AlbeLia®") Then
+                                        key.SetValue("DisplayIcon", icoName)
+                                        Exit For
+                                    End If
+                                End Using
+                            Next keyName
+                        End If
+                    End Using
                 End If
             Catch ex As Exception
                 ' Do nothing
