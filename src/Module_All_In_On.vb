@@ -99,8 +99,10 @@ Module Module_All_In_On
         Dim bmp As New Bitmap(width, Height)
         Using graphics__1 As Graphics = Graphics.FromImage(bmp)
             Dim font As New Font(fontname, fontsize)
-            graphics__1.FillRectangle(New SolidBrush(bgcolor), 0, 0, bmp.Width, bmp.Height)
-            graphics__1.DrawString(txt, font, New SolidBrush(fcolor), 0, 0)
+            Using bgBrush As New SolidBrush(bgcolor), fgBrush As New SolidBrush(fcolor)
+                graphics__1.FillRectangle(bgBrush, 0, 0, bmp.Width, bmp.Height)
+                graphics__1.DrawString(txt, font, fgBrush, 0, 0)
+            End Using
             graphics__1.Flush()
             font.Dispose()
             graphics__1.Dispose()
