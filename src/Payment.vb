@@ -34,6 +34,7 @@ Public Class Payment
     Dim total_unused_officer_incentive As Decimal
     Dim total_discount As Decimal
     Dim t_money As String
+    Dim payment_recorded As Boolean
 
     ''' <summary>
     ''' lParam is marshalled as a UTF-16 string, so the text reaches the native control as Unicode.
@@ -85,10 +86,10 @@ Public Class Payment
         Else
             If Char.IsDigit(e.KeyChar) Then
                 If Not Textbox_Amount_Selected.Text.IndexOf(".") = -1 Then
-                    ' The check uses the whole text length, not the caret position. With "12.34"
-                    ' the dot is at 2 and 2 + 3 = 5 equals the length, so no further digit is
-                    ' accepted anywhere in the box, even before the dot.
-                    If Textbox_Amount_Selected.Text.Length >= Textbox_Amount_Selected.Text.IndexOf(".") + 3 Then
+                    ' Only a caret after the dot is limited. With "12.34" the dot is at 2 and
+                    ' 2 + 3 = 5 equals the length, so no further decimal digit is accepted, while
+                    ' digits before the dot still are.
+                    If Textbox_Amount_Selected.SelectionStart > Textbox_Amount_Selected.Text.IndexOf(".") AndAlso Textbox_Amount_Selected.Text.Length >= Textbox_Amount_Selected.Text.IndexOf(".") + 3 Then
                         e.Handled = True
                     End If
                 End If
@@ -115,7 +116,7 @@ Public Class Payment
         Else
             If Char.IsDigit(e.KeyChar) Then
                 If Not TextBox_Discount.Text.IndexOf(".") = -1 Then
-                    If TextBox_Discount.Text.Length >= TextBox_Discount.Text.IndexOf(".") + 3 Then
+                    If TextBox_Discount.SelectionStart > TextBox_Discount.Text.IndexOf(".") AndAlso TextBox_Discount.Text.Length >= TextBox_Discount.Text.IndexOf(".") + 3 Then
                         e.Handled = True
                     End If
                 End If
@@ -142,7 +143,7 @@ Public Class Payment
         Else
             If Char.IsDigit(e.KeyChar) Then
                 If Not TextBox_Money.Text.IndexOf(".") = -1 Then
-                    If TextBox_Money.Text.Length >= TextBox_Money.Text.IndexOf(".") + 3 Then
+                    If TextBox_Money.SelectionStart > TextBox_Money.Text.IndexOf(".") AndAlso TextBox_Money.Text.Length >= TextBox_Money.Text.IndexOf(".") + 3 Then
                         e.Handled = True
                     End If
                 End If
@@ -187,6 +188,10 @@ Public Class Payment
                     ' TextBox_Advance_Payment, so all of them must be set before this call, as
                     ' Compute and the lines above do.
                     Button_Paid_Click(sender, e)
+                    If Not payment_recorded Then
+                        Me.Cursor = Cursors.Default
+                        Exit Sub
+                    End If
                     Me.Cursor = Cursors.Default
                     MsgBox("New payment record inserted successfully.", MsgBoxStyle.Information, "AlbeLia®")
                     Me.Close()
@@ -244,7 +249,7 @@ Public Class Payment
     ''' zero. For example, a net of 1,200.00 with a 50.00 discount becomes 1,150.00.
     ''' </summary>
     Private Sub Button_Discount_Accept_Click(sender As Object, e As EventArgs) Handles Button_Discount_Accept.Click
-        If TextBox_Discount.Text = String.Empty Then TextBox_Discount.Text = "0"
+        If TextBox_Discount.Text = String.Empty OrElse TextBox_Discount.Text = "." Then TextBox_Discount.Text = "0"
         discount_entered = TextBox_Discount.Text
         total_needed_cash = total_selected_unpaid_bill - advance_pay - total_unused_officer_incentive - CDec(discount_entered)
         Label_Money.Text = "Enter amount equal or higher than the net total of " & total_needed_cash.ToString("n2") & ":"
@@ -661,6 +666,7 @@ Public Class Payment
         ' the discount row gets "Given under TRN".
         CurrentPaymentRef = "Used under TRN" & Textbox_Transaction_Reference_Number.Text.ToString
         LastPMnt = "Given under TRN" & Textbox_Transaction_Reference_Number.Text.ToString
+        payment_recorded = False
 
         Try
             If connection.State = 0 Then
@@ -722,6 +728,7 @@ Public Class Payment
             Log("TRN " & Textbox_Transaction_Reference_Number.Text & " Payment")
             ExecuteNonQuery("insert into " & TableName4 & " (KB_ID, Log_Date, Log) values ('" + MySqlHelper.EscapeString(My.Settings.KB_ID) + "','" & Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & "','" & MySqlHelper.EscapeString(TextBox_Log.Text) & "')", connection)
             TextBox_Log.Clear()
+            payment_recorded = True
 
         Catch ex As Exception
             MsgBox(ex.Message & " Checking your internet connection may solve the problem.", MsgBoxStyle.Exclamation, "AlbeLia®")
