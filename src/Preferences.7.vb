@@ -120,6 +120,14 @@ Partial Public Class preferences
                     Dim temp_string As String = TextBox_Incentive.Text
                     temp_string = temp_string.TrimEnd(".")
                     officer_incentive_amount = temp_string
+                    If officer_incentive_amount <= 0 OrElse officer_incentive_amount >= 99999 Then
+                        Label_Connecting.Visible = False
+                        Cursor = Cursors.Default
+                        MsgBox(If(officer_incentive_amount <= 0, "Officer monthly incentive amount should be greater than zero.", "Officer monthly incentive amount is too much."), MsgBoxStyle.Information, "AlbeLia®")
+                        TextBox_Incentive.SelectAll()
+                        TextBox_Incentive.Focus()
+                        Exit Sub
+                    End If
 
                     ' The amount and OMI='Yes' are written in one update, before the residents'
                     ' start months are set.
@@ -1020,7 +1028,8 @@ Partial Public Class preferences
                 End If
             End If
 
-            ' Unlike the sections above, membership does not compare against the stored settings.
+            ' Unlike the sections above, membership does not compare against the stored settings
+            ' while its box is checked.
             ' While the box is checked and the amount is valid, it writes and logs "activated" on
             ' every save. It sets no resident start months.
             If CheckBox_Membership.Checked = do_next Then
@@ -1111,15 +1120,16 @@ Partial Public Class preferences
                     End If
                 End If
             Else
-                ' This runs on every save while the box is unchecked, whatever is stored. Each
-                ' such save writes a zero fee and adds a "deactivated" log row.
-                ' Membership_Fixed_Amount is left as it was.
-                membership_fee_bill = "No"
-                membership_amount = 0
-                ExecuteNonQuery("update " & TableName2 & " set Membership_Fee='" & membership_amount & "',Membership_Bill='" & membership_fee_bill & "' where KB_ID='" & My.Settings.KB_ID & "'", connection)
-                Log("Membership Fee bill is deactivated.")
-                ExecuteNonQuery("insert into " & TableName4 & " (KB_ID, Log_Date, Log) values ('" & My.Settings.KB_ID & "','" & Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & "','" & MySqlHelper.EscapeString(TextBox_Log.Text) & "')", connection)
-                TextBox_Log.Clear()
+                ' This runs only when the stored flag is "Yes". It writes a zero fee and adds a
+                ' "deactivated" log row. Membership_Fixed_Amount is left as it was.
+                If return_data.Rows(0)("Membership_Bill").ToString = "Yes" Then
+                    membership_fee_bill = "No"
+                    membership_amount = 0
+                    ExecuteNonQuery("update " & TableName2 & " set Membership_Fee='" & membership_amount & "',Membership_Bill='" & membership_fee_bill & "' where KB_ID='" & My.Settings.KB_ID & "'", connection)
+                    Log("Membership Fee bill is deactivated.")
+                    ExecuteNonQuery("insert into " & TableName4 & " (KB_ID, Log_Date, Log) values ('" & My.Settings.KB_ID & "','" & Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & "','" & MySqlHelper.EscapeString(TextBox_Log.Text) & "')", connection)
+                    TextBox_Log.Clear()
+                End If
             End If
 
             ' The new tenant fee works like membership. It makes no comparison with the stored
@@ -1210,7 +1220,7 @@ Partial Public Class preferences
                     End If
                 End If
             Else
-                ' As with membership, every save with the box unchecked writes a zero fee and logs
+                ' Unlike membership, every save with the box unchecked writes a zero fee and logs
                 ' the deactivation again.
                 new_tenant_fee_bill = "No"
                 new_tenant_amount = 0
