@@ -98,9 +98,8 @@ Public Class SOA
                     DataGridViewSOA.ClearSelection()
                     Dim advance_payment As Decimal
 
-                    ' Only the first returned row is read below, not a sum of all unused advance
-                    ' payments.
-                    LoadDB("Select Amount as advance_payment from " & TableName & " where KB_ID='" & EscapeSql(My.Settings.KB_ID) & "' and Account_Number='" & EscapeSql(Textbox_Account_Number.Text) & "' and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dt2, connection)
+                    ' The query returns one row holding the sum of all unused advance payments.
+                    LoadDB("Select sum(Amount) as advance_payment from " & TableName & " where KB_ID='" & EscapeSql(My.Settings.KB_ID) & "' and Account_Number='" & EscapeSql(Textbox_Account_Number.Text) & "' and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dt2, connection)
 
                     If dt2.Rows.Count > 0 Then
                         If IsDBNull(dt2.Rows(0)("advance_payment")) Then
