@@ -810,6 +810,9 @@ Public NotInheritable Class SplashScreen1
             Catch ex As Exception
                 MsgBox(ex.Message & " Checking your internet connection may solve the problem.", vbExclamation, "AlbeLia®")
                 Button_Verify.Enabled = True
+                If connection.State = ConnectionState.Open Then
+                    connection.Close()
+                End If
             End Try
         Catch ex As Exception
             MsgBox(ex.Message & " Checking your internet connection may solve the problem.", vbExclamation, "AlbeLia®")
