@@ -80,9 +80,9 @@ Partial Public Class Unit_management
                 connection.Open()
             End If
 
-            ' Both check boxes may be ticked. Then both queries run and Fill appends into the same
-            ' DT, so the grid and the row count in the second block include the first block's
-            ' rows. With neither ticked, nothing is searched.
+            ' Both check boxes may be ticked. Then both queries run and the second block clears
+            ' DT before its Fill, so the grid and the row count in the second block show only its
+            ' own rows. With neither ticked, nothing is searched.
             If CheckBox_Search_Owner_byAccountNumber.Checked = True Then
                 LoadDBWithParameters("Select Unit_Number,Account_Number,First_Name,Last_Name,Mobile_Phone,Unit_Area,Email_Address,Status,Owner_Date_Started,Bill_Monthly_Dues,Officer,Active" &
                    " from " & TableName5 & " where KB_ID=@KB_ID and" &
@@ -113,6 +113,7 @@ Partial Public Class Unit_management
             End If
 
             If CheckBox_Search_Owner_byLastname.Checked = True Then
+                DT.Clear()
                 LoadDBWithParameters("select Unit_Number,Account_Number,First_Name,Last_Name,Mobile_Phone,Unit_Area,Email_Address,Status,Owner_Date_Started,Bill_Monthly_Dues,Officer,Active" &
                        " from " & TableName5 & " where KB_ID=@KB_ID and" &
                        " Unit_Number=@Unit_Number and" &
@@ -367,6 +368,13 @@ Partial Public Class Unit_management
         End If
     End Sub
 
+    Private Sub QuitHiddenExcel(ByVal excel As Object)
+        If excel IsNot Nothing AndAlso Not excel.Visible Then
+            excel.DisplayAlerts = False
+            excel.Quit()
+        End If
+    End Sub
+
     Private Sub Button_Export_To_Excel_Owner_Click(sender As Object, e As EventArgs) Handles Button_Export_To_Excel_Owner.Click
         Me.Cursor = Cursors.WaitCursor
         Button_Export_To_Excel_Owner.Visible = False
@@ -456,6 +464,10 @@ Partial Public Class Unit_management
                 Cursor = Cursors.Default
                 MsgBox(ex.Message & " MS Excel not found.", vbInformation + vbOKOnly, "AlbeLia®")
                 connection.Close()
+                QuitHiddenExcel(excel)
+                Button_Export_To_Excel_Owner.Visible = True
+                Label_Exporting_Owner.Visible = False
+                ProgressBar_Excel_Owner.Visible = False
                 Exit Sub
             Finally
                 Dtable.Dispose()
@@ -465,6 +477,7 @@ Partial Public Class Unit_management
         Catch ex As Exception
             Cursor = Cursors.Default
             MsgBox(ex.Message & " MS Excel not found..", vbInformation + vbOKOnly, "AlbeLia®")
+            QuitHiddenExcel(excel)
         End Try
         Button_Export_To_Excel_Owner.Visible = True
         Label_Exporting_Owner.Visible = False

@@ -34,6 +34,14 @@ Namespace Excel
             End Set
         End Property
 
+        ' Excel's prompts, such as the offer to save on Quit; a stand-in shows none.
+        Public Property DisplayAlerts As Boolean
+
+        ' Closes the instance, dropping the unsaved sheet; nothing is written.
+        Public Sub Quit()
+            ActiveSheet = Nothing
+        End Sub
+
         Private Shared Function NextFilePath() As String
             Dim folder As String = Environment.GetEnvironmentVariable("EXCEL_STUB_DIR")
             If String.IsNullOrEmpty(folder) Then folder = Path.Combine(Directory.GetCurrentDirectory(), "excel-out")
