@@ -78,6 +78,9 @@ Partial Public Class Unit_management
             Catch ex As Exception
                 MsgBox(ex.Message & " MS Excel not found..", MsgBoxStyle.Information, "AlbeLia®")
                 connection.Close()
+                Me.Button_Export_To_Excel_Tenant.Visible = True
+                Me.Label_Exporting_Tenant.Visible = False
+                Me.ProgressBar_Excel_Tenant.Visible = False
                 Exit Sub
             Finally
                 dataset1.Dispose()
@@ -203,11 +206,11 @@ Partial Public Class Unit_management
             If e.Button = System.Windows.Forms.MouseButtons.Right Then
                 ' Setting CurrentCell to the clicked cell makes CurrentRow the clicked row, so the
                 ' fields below are read from the row under the pointer.
-                DataGridView_All.CurrentCell = DataGridView_All(e.ColumnIndex, e.RowIndex)
+                If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then DataGridView_All.CurrentCell = DataGridView_All(e.ColumnIndex, e.RowIndex)
                 Dim i As Integer
                 With Me.DataGridView_All
                     If e.RowIndex >= 0 Then
-                        i = .CurrentRow.Index
+                        i = e.RowIndex
                         Unit_Number_Ram = .Rows(i).Cells("Unit_Number").Value.ToString
                         Account_Number_Ram = .Rows(i).Cells("Account_Number").Value.ToString
                         First_Name_Ram = .Rows(i).Cells("First_Name").Value.ToString
@@ -237,17 +240,16 @@ Partial Public Class Unit_management
         If e.RowIndex >= 0 Then
             Dim row As DataGridViewRow
             row = Me.DataGridView_Tenant.Rows(e.RowIndex)
-            ' The tenant account number is stored for later use, but the lookup below does not use
-            ' it.
+            ' The tenant account number is stored for later use and for the lookup below.
             DGV_Tenant_Account_Number_Ram = row.Cells("Tenant_Account_Number").Value.ToString
             First_Name_Ram = row.Cells("First_Name").Value.ToString
             Last_Name_Ram = row.Cells("Last_Name").Value.ToString
             Try
                 If connection.State = ConnectionState.Closed Then connection.Open()
-                ' The tenant is looked up by first and last name within this KB_ID, not by the
-                ' account number stored just above. If several rows share the name, only the first
-                ' returned row is shown.
-                LoadDB("Select * from " & TableName6 & " where KB_ID='" & My.Settings.KB_ID & "' and First_Name='" & MySqlHelper.EscapeString(First_Name_Ram) & "' and Last_Name = '" & MySqlHelper.EscapeString(Last_Name_Ram) & "'", dataset9, connection)
+                ' The tenant is looked up by the account number stored just above within this
+                ' KB_ID. A row without an account number is looked up by first and last name, and
+                ' if several rows share the name, only the first returned row is shown.
+                LoadDB("Select * from " & TableName6 & " where KB_ID='" & My.Settings.KB_ID & "' and " & If(DGV_Tenant_Account_Number_Ram <> "", "Tenant_Account_Number='" & MySqlHelper.EscapeString(DGV_Tenant_Account_Number_Ram) & "'", "First_Name='" & MySqlHelper.EscapeString(First_Name_Ram) & "' and Last_Name = '" & MySqlHelper.EscapeString(Last_Name_Ram) & "'"), dataset9, connection)
                 Me.GroupBox_Tenant.Visible = True
                 Me.Label_Present_Tenant.Text = "Tenant Information"
                 Me.TextBox_TFN.Text = dataset9.Rows(0).Item("First_Name").ToString
