@@ -89,7 +89,7 @@ Partial Public Class Unit_management
     Private Sub Textbox_Vehicles_keypress(sender As Object, e As KeyPressEventArgs) Handles TextBox_Vehicles.KeyPress
         e.Handled = Not (Char.IsNumber(e.KeyChar) Or e.KeyChar = Chr(Keys.Back) Or e.KeyChar = "."c)
     End Sub
-    Private Sub TextBox_Vehicles_Validating(sender As Object, e As CancelEventArgs) Handles TextBox_Initial_Water_Meter_Reading.Validating
+    Private Sub TextBox_Vehicles_Validating(sender As Object, e As CancelEventArgs) Handles TextBox_Vehicles.Validating
         TextBox_Vehicles.Text = TextBox_Vehicles.Text.Replace("'", "")
     End Sub
     Private Sub Textbox_First_Name_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Textbox_First_Name.KeyPress
