@@ -33,6 +33,7 @@ Partial Public Class Unit_management
 
             ' The column is unbound, so its cells are filled by hand below and are looked up by
             ' the Name "ownerdatestarted", not by HeaderText.
+            If DataGridView_All.Columns.Contains("ownerdatestarted") Then DataGridView_All.Columns.Remove("ownerdatestarted")
             Dim Owner_Date_Started As New DataGridViewTextBoxColumn()
             Owner_Date_Started.HeaderText = "Owner_Date_Started"
             Owner_Date_Started.Name = "ownerdatestarted"
@@ -42,9 +43,8 @@ Partial Public Class Unit_management
             ' month.
             LoadDB("Select DATE_FORMAT(Owner_Date_Started, '%H:%i:%s - %W %M %Y') As owner_date,Account_Number,Status from " & TableName5 & " where KB_ID='" & Sql_Escape(My.Settings.KB_ID) & "'", DT02b, connection)
 
-            ' If this KB_ID has no units, Rows(0) throws, the Catch shows its message and the date
-            ' column stays empty.
-            MsgBox(DT02b.Rows(0).Item("owner_date"))
+            ' If this KB_ID has no units, the loop below runs zero times and the date column stays
+            ' empty.
 
             ' Dates are placed by row position, not by Account_Number, so both queries must keep
             ' the same WHERE clause and return rows in the same order; a filter or sort added to
