@@ -68,7 +68,7 @@ Partial Public Class Unit_management
                 ' The match is an exact, case-sensitive string compare against the stored Status
                 ' value.
                 If Dt_Owner_Tenant.Rows(0).Item("Status").ToString = "Past Owner" Then
-                    MsgBox("Account number " & Textbox_Account_Number.Text & " is the of Past Owner of Unit Number " & Label_Unit_Number.Text & ", You can only add tenant to Present Owner accounts.", MsgBoxStyle.Information, "AlbeLia®")
+                    MsgBox("Account number " & Account_Number_Ram & " is the of Past Owner of Unit Number " & Label_Unit_Number.Text & ", You can only add tenant to Present Owner accounts.", MsgBoxStyle.Information, "AlbeLia®")
                 Else
                     GroupBox_Owner.Enabled = True
                     GroupBox_Owner.Text = ""
@@ -128,9 +128,9 @@ Partial Public Class Unit_management
             Exit Sub
         End If
         Dim Dt_Tenant As New DataTable
-        ' The tenant is matched by first and last name within KB_ID only, with no unit or account
-        ' filter. When several rows match, the first one returned is the one edited.
-        LoadDB("Select First_Name,Last_Name,Email_Address,Mobile_Phone,Tenant_Account_Number from " & TableName6 & " where KB_ID='" & My.Settings.KB_ID & "' and First_Name='" & Sql_Text(First_Name_Ram) & "' and Last_Name = '" & Sql_Text(Last_Name_Ram) & "'", Dt_Tenant, connection)
+        ' The tenant is matched by first and last name within KB_ID and the selected unit, with no
+        ' account filter. When several rows match, the first one returned is the one edited.
+        LoadDB("Select First_Name,Last_Name,Email_Address,Mobile_Phone,Tenant_Account_Number from " & TableName6 & " where KB_ID='" & My.Settings.KB_ID & "' and Unit_Number='" & Sql_Text(Unit_Number_Ram) & "' and First_Name='" & Sql_Text(First_Name_Ram) & "' and Last_Name = '" & Sql_Text(Last_Name_Ram) & "'", Dt_Tenant, connection)
         Try
             If connection.State = ConnectionState.Closed Then
                 connection.Open()
@@ -204,9 +204,9 @@ Partial Public Class Unit_management
             ' label, which was just set from Unit_Number_Ram.
             LoadDB("select Tenant_Account_Number,First_Name,Last_Name,Status,Mobile_Phone,Email_Address,Tenant_Date_Started from " & TableName6 & " where KB_ID='" & My.Settings.KB_ID & "' and Unit_Number='" & Sql_Text(Label_Unit_Number.Text) & "'", DT_Search_Tenant, connection)
 
-            ' A unit with no tenant rows returns an empty table. Rows(0) then throws, and that
-            ' case ends in the Catch, not in this message.
-            If IsDBNull(DT_Search_Tenant.Rows(0).Item("Tenant_Account_Number")) Then
+            ' A unit with no tenant rows returns an empty table, and that case also ends in this
+            ' message.
+            If DT_Search_Tenant.Rows.Count = 0 OrElse IsDBNull(DT_Search_Tenant.Rows(0).Item("Tenant_Account_Number")) Then
                 Me.Cursor = Cursors.Default
                 MsgBox("This unit has no tenant record yet.", MsgBoxStyle.Information, "AlbeLia®")
                 Label_Back.Visible = False
