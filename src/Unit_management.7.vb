@@ -36,8 +36,7 @@ Partial Public Class Unit_management
             Exit Sub
         End If
         Dim bCheck As New Regex("^([\w-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([\w-]+\.)+))([a-zA-Z]{2,4}|[0-9]{1,3})(\]?)$")
-        ' The check uses the trimmed text, but the update below stores the raw text, so
-        ' surrounding spaces are saved.
+        ' The check uses the trimmed text, and the update below stores the trimmed text.
         If bCheck.IsMatch(TextBox_TEA.Text.Trim) = False Then
             Cursor = Cursors.Default
             MsgBox("Invalid Email Address.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "AlbeLia®")
@@ -74,9 +73,9 @@ Partial Public Class Unit_management
             If connection.State = ConnectionState.Closed Then
                 connection.Open()
             End If
-            ' The row is matched by KB_ID and the names held in the _Temp boxes, not by unit.
-            ' Every row under this KB_ID with that old first and last name gets the new values.
-            ExecuteNonQuery("update " + TableName6 + " Set First_Name='" + MySqlHelper.EscapeString(TextBox_TFN.Text) + "',Last_Name='" + MySqlHelper.EscapeString(TextBox_TLN.Text) + "',Mobile_Phone='" + MySqlHelper.EscapeString(TextBox_TMN.Text) + "',Email_Address='" + MySqlHelper.EscapeString(TextBox_TEA.Text) + "' where KB_ID='" + My.Settings.KB_ID + "' and First_Name='" + MySqlHelper.EscapeString(TextBox_TFN_Temp.Text) + "' and Last_Name='" + MySqlHelper.EscapeString(TextBox_TLN_Temp.Text) + "'", connection)
+            ' The row is matched by KB_ID, unit and the names held in the _Temp boxes.
+            ' Every row of this unit with that old first and last name gets the new values.
+            ExecuteNonQuery("update " + TableName6 + " Set First_Name='" + MySqlHelper.EscapeString(TextBox_TFN.Text) + "',Last_Name='" + MySqlHelper.EscapeString(TextBox_TLN.Text) + "',Mobile_Phone='" + MySqlHelper.EscapeString(TextBox_TMN.Text) + "',Email_Address='" + MySqlHelper.EscapeString(TextBox_TEA.Text.Trim) + "' where KB_ID='" + My.Settings.KB_ID + "' and Unit_Number='" + MySqlHelper.EscapeString(Label_Unit_Number.Text) + "' and First_Name='" + MySqlHelper.EscapeString(TextBox_TFN_Temp.Text) + "' and Last_Name='" + MySqlHelper.EscapeString(TextBox_TLN_Temp.Text) + "'", connection)
             ' Log appends to TextBox_Log, and the insert below stores its whole text. Clearing it
             ' afterwards keeps the next entry from repeating this line.
             Log("Unit Number " + Label_Unit_Number.Text + " under account number " + TextBox_TAN.Text + " has updated some information.")
@@ -186,15 +185,14 @@ Partial Public Class Unit_management
             ' row stays while earlier tenants may still be "Present Tenant".
             MsgBox("Tenant information of Unit Number " + Label_Unit_Number.Text + " has been updated successfully.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "AlbeLia®")
             GroupBox_Tenant.Visible = False
-            ' The CInt round trip drops leading zeros, so "007" is queried as "7". Non-numeric
-            ' text throws here, after the insert, and ends in the Catch block.
-            LoadDB("select * from " + TableName6 + " where KB_ID='" + My.Settings.KB_ID + "' and Unit_Number='" + CStr(CInt(Label_Unit_Number.Text)) + "'", dt_temp, connection)
+            ' The unit number is queried exactly as the insert above stored it.
+            LoadDB("select * from " + TableName6 + " where KB_ID='" + My.Settings.KB_ID + "' and Unit_Number='" + MySqlHelper.EscapeString(Label_Unit_Number.Text) + "'", dt_temp, connection)
             ' Same filter as dt_temp, so the two tables have matching row counts. The loop takes
             ' its count from dt_temp and reads its rows from dtdate.
-            LoadDB("select Tenant_Date_Started as tenant_date,Unit_Number,Tenant_Account_Number,Status,First_Name,Last_Name from " + TableName6 + " where KB_ID='" + My.Settings.KB_ID + "' and Unit_Number='" + CStr(CInt(Label_Unit_Number.Text)) + "'", dtdate, connection)
+            LoadDB("select Tenant_Date_Started as tenant_date,Unit_Number,Tenant_Account_Number,Status,First_Name,Last_Name from " + TableName6 + " where KB_ID='" + My.Settings.KB_ID + "' and Unit_Number='" + MySqlHelper.EscapeString(Label_Unit_Number.Text) + "'", dtdate, connection)
             ' The aggregate always returns one row, and MAX ignores null dates. Rows(0) therefore
             ' exists, and it holds a date whenever any row has one.
-            LoadDB("select MAX(Tenant_Date_Started) as latest_tenant_date_started from " + TableName6 + " where KB_ID='" + My.Settings.KB_ID + "' and Unit_Number='" + CStr(CInt(Label_Unit_Number.Text)) + "'", dt, connection)
+            LoadDB("select MAX(Tenant_Date_Started) as latest_tenant_date_started from " + TableName6 + " where KB_ID='" + My.Settings.KB_ID + "' and Unit_Number='" + MySqlHelper.EscapeString(Label_Unit_Number.Text) + "'", dt, connection)
             For t_row As Integer = 0 To dt_temp.Rows.Count - 1 Step +1
                 ' "True = True" evaluates to True, so this branch runs when the start date is
                 ' null.
@@ -203,15 +201,14 @@ Partial Public Class Unit_management
                         ' Deletes the unit's rows with a null Tenant_Account_Number. The test is
                         ' on the account number, not the date, and it runs once for each null-date
                         ' row.
-                        ExecuteNonQuery("delete from " + TableName6 + " where KB_ID='" + My.Settings.KB_ID + "' and Unit_Number='" + CStr(CInt(Label_Unit_Number.Text)) + "' and Tenant_Account_Number is null", connection)
+                        ExecuteNonQuery("delete from " + TableName6 + " where KB_ID='" + My.Settings.KB_ID + "' and Unit_Number='" + MySqlHelper.EscapeString(Label_Unit_Number.Text) + "' and Tenant_Account_Number is null", connection)
                     Case Else
                         ' Only rows strictly older than the latest start date change. A row
                         ' started in the same second as the newest stays present.
                         If CDate(dtdate.Rows(t_row).Item("tenant_date")) < CDate(dt.Rows(0).Item("latest_tenant_date_started")) Then
-                            ' Matched by names within the unit, so every row of the unit with
-                            ' these names changes, whatever its date. That includes the new row if
-                            ' it carries the same names.
-                            ExecuteNonQuery("update " + TableName6 + " set Status='Past Tenant' where KB_ID='" + My.Settings.KB_ID + "' and Unit_Number='" + CStr(CInt(Label_Unit_Number.Text)) + "' and First_Name='" & MySqlHelper.EscapeString(Convert.ToString(dtdate.Rows(t_row).Item("First_Name"))) & "'and Last_Name='" & MySqlHelper.EscapeString(Convert.ToString(dtdate.Rows(t_row).Item("Last_Name"))) & "'", connection)
+                            ' Matched by names within the unit, limited to rows started before the
+                            ' latest start date, so the new row keeps its present status.
+                            ExecuteNonQuery("update " + TableName6 + " set Status='Past Tenant' where KB_ID='" + My.Settings.KB_ID + "' and Unit_Number='" + MySqlHelper.EscapeString(Label_Unit_Number.Text) + "' and First_Name='" & MySqlHelper.EscapeString(Convert.ToString(dtdate.Rows(t_row).Item("First_Name"))) & "'and Last_Name='" & MySqlHelper.EscapeString(Convert.ToString(dtdate.Rows(t_row).Item("Last_Name"))) & "' and Tenant_Date_Started<'" & CDate(dt.Rows(0).Item("latest_tenant_date_started")).ToString("yyyy-MM-dd HH:mm:ss") & "'", connection)
                         End If
                 End Select
 
