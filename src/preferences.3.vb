@@ -302,9 +302,9 @@ Partial Public Class preferences
     Private Sub CheckBox_Monthly_Dues_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox_Monthly_Dues.CheckedChanged
         Me.Cursor = Cursors.WaitCursor
         Dim dt_preference As New DataTable
-        If connection.State = 0 Then connection.Open()
-        LoadDB("select * from " & TableName2 & " where KB_ID='" & My.Settings.KB_ID & "'", dt_preference, connection)
         Try
+            If connection.State = 0 Then connection.Open()
+            LoadDB("select * from " & TableName2 & " where KB_ID='" & My.Settings.KB_ID & "'", dt_preference, connection)
             ' A null Monthly_Dues means dues were never saved. Checking the box starts with empty,
             ' enabled fields and the fixed-amount option selected. If no row exists for KB_ID,
             ' Rows(0) throws and the Catch below reports it.
@@ -375,9 +375,9 @@ Partial Public Class preferences
     Private Sub CheckBox_Water_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox_Water.CheckedChanged
         Me.Cursor = Cursors.WaitCursor
         Dim dt_preference As New DataTable
-        If connection.State = 0 Then connection.Open()
-        LoadDB("Select * from " & TableName2 & " where KB_ID='" & My.Settings.KB_ID & "'", dt_preference, connection)
         Try
+            If connection.State = 0 Then connection.Open()
+            LoadDB("Select * from " & TableName2 & " where KB_ID='" & My.Settings.KB_ID & "'", dt_preference, connection)
             ' With no saved row, checking only enables the blank fields. Nothing is read from the
             ' table.
             If dt_preference.Rows.Count = 0 Then
