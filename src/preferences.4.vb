@@ -16,12 +16,11 @@ Partial Public Class preferences
 
         ' Opens the shared connection only if it is closed; the Finally block closes it again, so
         ' each toggle has its own open and close.
-        If connection.State = ConnectionState.Closed Then connection.Open()
-
-        ' KB_ID is escaped because it is placed inside single quotes in the SQL text.
-        LoadDB("Select * from " + TableName2 + " where KB_ID='" + MySqlHelper.EscapeString(My.Settings.KB_ID) + "'", DataTable1, connection)
-
         Try
+            If connection.State = ConnectionState.Closed Then connection.Open()
+
+            ' KB_ID is escaped because it is placed inside single quotes in the SQL text.
+            LoadDB("Select * from " + TableName2 + " where KB_ID='" + MySqlHelper.EscapeString(My.Settings.KB_ID) + "'", DataTable1, connection)
 
             ' Nothing compared with an Integer is 0, so this branch runs when the KB_ID query
             ' returned no rows, and the box is only enabled or cleared.
@@ -96,9 +95,8 @@ Partial Public Class preferences
 
         Try
 
-            ' Rows(0) assumes the KB_ID row exists; with no rows this throws, and the Catch block
-            ' shows the message box instead of setting the controls.
-            If IsDBNull(DataTable1.Rows(0).Item("Membership_Fee")) Then
+            ' With no KB_ID row, the controls are set the same way as for a null fee.
+            If DataTable1.Rows.Count = 0 OrElse IsDBNull(DataTable1.Rows(0).Item("Membership_Fee")) Then
 
                 Select Case CheckBox_Membership.Checked
 
@@ -199,7 +197,7 @@ Partial Public Class preferences
 
         Try
 
-            If IsDBNull(DataTable1.Rows(0).Item("New_Tenant_Fee")) Then
+            If DataTable1.Rows.Count = 0 OrElse IsDBNull(DataTable1.Rows(0).Item("New_Tenant_Fee")) Then
 
                 Select Case CheckBox_New_Tenant.Checked
 
