@@ -102,6 +102,14 @@ Partial Public Class preferences
                     strmoiamount = TextBox_Incentive.Text
                     strmoiamount = strmoiamount.TrimEnd(".")
                     officer_incentive_amount = CDec(strmoiamount)
+                    If officer_incentive_amount <= 0 Then
+                        Label_Connecting.Visible = False
+                        Cursor = Cursors.Default
+                        MsgBox("Officer monthly incentive amount should be greater than zero.", MsgBoxStyle.Information, "AlbeLia®")
+                        TextBox_Incentive.SelectAll()
+                        TextBox_Incentive.Focus()
+                        Exit Sub
+                    End If
                     If officer_incentive_amount < 99999 Then
                         ExecuteNonQuery("update " & TableName2 &
                                         " set Officer_Monthly_Incentive='" & officer_incentive_amount &
