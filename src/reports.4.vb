@@ -1256,7 +1256,7 @@ Partial Public Class reports
                 Dim dt_total_discount_given As New DataTable
                 ' This total replaces whatever the Discount section wrote to
                 ' TextBox_Total_Discount_Given, and it is the value subtracted in the balance.
-                LoadDB("select sum(Amount) as total_discount_given from " & TableName & " where KB_ID='" & My.Settings.KB_ID & "' and Transaction_Type='Discount' and Transaction_Date between '" & from_date & "' and '" & to_date & "'", dt_total_discount_given, connection)
+                LoadDB("select sum(Amount) as total_discount_given from " & TableName & " where KB_ID='" & My.Settings.KB_ID & "' and Transaction_Type='Discount' and Bill_Status='Used' and Transaction_Date_Used between '" & from_date & "' and '" & to_date & "'", dt_total_discount_given, connection)
                 If IsDBNull(dt_total_discount_given.Rows(0).Item("total_discount_given")) Then
                     total_discount_given = 0
                     TextBox_Total_Discount_Given.Text = total_discount_given.ToString("n2")
