@@ -301,7 +301,7 @@ Partial Public Class reports
 
         Dim search2 = New DataTable
 
-        If e.RowIndex >= 0 Then
+        If e.RowIndex >= 0 AndAlso Not DataGridViewReports.Rows(e.RowIndex).IsNewRow Then
 
             Dim row As DataGridViewRow
 
