@@ -146,10 +146,10 @@ Public Class unittransaction
     Private Sub DataGridViewTable_Homeowner_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView_Unit_Transaction.CellMouseDown
         Cursor = Cursors.WaitCursor
         Try
-            If e.Button = MouseButtons.Right Then
+            If e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 Then
                 ' Moving the current cell to the clicked one makes the context menu act on the row
                 ' under the pointer rather than on the row selected before.
-                DataGridView_Unit_Transaction.CurrentCell = DataGridView_Unit_Transaction(e.ColumnIndex, e.RowIndex)
+                DataGridView_Unit_Transaction.CurrentCell = DataGridView_Unit_Transaction(Math.Max(e.ColumnIndex, 0), e.RowIndex)
                 With DataGridView_Unit_Transaction
                     If e.RowIndex >= 0 Then
                         Dim i As Integer = .CurrentRow.Index
