@@ -153,6 +153,7 @@ Partial Public Class Generate
                             If DateTime.Compare(FirstDayOfMonth(CDate(dt_monthly_parking_fee_bill.Rows(0)("present_billing_monthPF").ToString)), DateTime.Now) <= 0 Then
                                 Parking_fee_bill_counter = Parking_fee_bill_counter + 1
                                 Call Button_Random_Click(sender, e)
+                                Dim transaction As MySqlTransaction = connection.BeginTransaction()
                                 ' With no vehicles no bill is written, yet the update below still
                                 ' advances Previous_Month_Year_PF. That month is passed over and
                                 ' never billed later.
@@ -167,6 +168,7 @@ Partial Public Class Generate
                                     TextBox1_Log.Clear()
                                 End If
                                 ExecuteNonQuery("update " & TableName1 & " set Previous_Month_Year_PF='" & FirstDayOfMonth(dt_monthly_parking_fee_bill.Rows(0)("present_billing_monthPF").ToString).ToString("yyyy-MM-dd") & "' where KB_ID='" & MySqlHelper.EscapeString(My.Settings.KB_ID) & "' and  Account_Number='" & MySqlHelper.EscapeString(dt_account_parking.Rows(i)("Account_Number").ToString) & "'", connection)
+                                transaction.Commit()
                             End If
                             dt_monthly_parking_fee_bill.Reset()
                         Next
@@ -197,6 +199,7 @@ Partial Public Class Generate
                             If DateTime.Compare(FirstDayOfMonth(CDate(dt_account_officer_incentive.Rows(0)("present_officer_discount").ToString)), DateTime.Now) <= 0 Then
                                 Officer_incentive_counter = Officer_incentive_counter + 1
                                 Call Button_Random_Click(sender, e)
+                                Dim transaction As MySqlTransaction = connection.BeginTransaction()
                                 ' Incentives go into the same table as bills. They carry status
                                 ' 'Unused' rather than 'Unpaid', and every officer gets the same
                                 ' flat Officer_Monthly_Incentive amount.
@@ -206,6 +209,7 @@ Partial Public Class Generate
                                 ExecuteNonQuery("insert into " & TableName4 & " (KB_ID,Log_Date,Log) values ('" & MySqlHelper.EscapeString(My.Settings.KB_ID) & "','" & DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & "','" & MySqlHelper.EscapeString(TextBox1_Log.Text) & "')", connection)
                                 TextBox1_Log.Clear()
                                 ExecuteNonQuery("update " & TableName1 & " set Previous_Month_Year_OMI='" & FirstDayOfMonth(dt_account_officer_incentive.Rows(0)("present_officer_discount").ToString).ToString("yyyy-MM-dd") & "' where KB_ID='" & MySqlHelper.EscapeString(My.Settings.KB_ID) & "' and Account_Number='" & MySqlHelper.EscapeString(dt_monthly_officer_incentive.Rows(i)("Account_Number").ToString) & "'", connection)
+                                transaction.Commit()
                             End If
                             dt_account_officer_incentive.Reset()
                         Next
