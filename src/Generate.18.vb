@@ -205,7 +205,7 @@ Partial Public Class Generate
                             TextBox_Total_Unpaid.Text = total_unpaid_no_null.ToString("n2")
                         End If
 
-                        LoadDB("Select Amount as advance_payment from " + TableName + " where KB_ID='" + My.Settings.KB_ID + "' and Account_Number='" + acct_num + "' and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dta, connection)
+                        LoadDB("Select sum(Amount) as advance_payment from " + TableName + " where KB_ID='" + My.Settings.KB_ID + "' and Account_Number='" + acct_num + "' and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dta, connection)
 
                         If dta.Rows.Count > 0 Then
                             If IsDBNull(dta.Rows(0).Item("advance_payment")) Then

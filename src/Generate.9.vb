@@ -241,9 +241,9 @@ Partial Public Class Generate
                         End If
 
                         'advance payment
-                        LoadTable("Select Amount as advance_payment from " & TableName & " where KB_ID='" & My.Settings.KB_ID & "' and Account_Number=@value and Transaction_Type='Advance Payment' and Bill_Status='Unused'", advance, account)
+                        LoadTable("Select sum(Amount) as advance_payment from " & TableName & " where KB_ID='" & My.Settings.KB_ID & "' and Account_Number=@value and Transaction_Type='Advance Payment' and Bill_Status='Unused'", advance, account)
 
-                        ' Only the first Unused advance row is read. No row, or a DBNull amount,
+                        ' All Unused advance rows are summed into one row. No row, or a DBNull sum,
                         ' gives 0.00.
                         If advance.Rows.Count > 0 Then
                             If IsDBNull(advance.Rows(0).Item("advance_payment")) Then

@@ -771,8 +771,8 @@ Public Class Payment
                 If connection.State = 0 Then
                     connection.Open()
                 End If
-                LoadDB("Select Amount as advance_payment from " & TableName & " where KB_ID='" + MySqlHelper.EscapeString(My.Settings.KB_ID) + "' and Account_Number='" & MySqlHelper.EscapeString(Textbox_Account_Number.Text) & "' and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dtb, connection)
-                ' Only the first Unused advance row is read here, and a NULL amount counts as
+                LoadDB("Select sum(Amount) as advance_payment from " & TableName & " where KB_ID='" + MySqlHelper.EscapeString(My.Settings.KB_ID) + "' and Account_Number='" & MySqlHelper.EscapeString(Textbox_Account_Number.Text) & "' and Transaction_Type='Advance Payment' and Bill_Status='Unused'", dtb, connection)
+                ' All Unused advance rows are summed into one row, and a NULL sum counts as
                 ' zero.
                 If dtb.Rows.Count > 0 Then
                     If IsDBNull(dtb.Rows(0)("advance_payment")) Then
