@@ -204,8 +204,8 @@ Partial Public Class Unit_management
             ' Only a right click updates the stored selection. No database call is made here, and
             ' the panels on screen are not refreshed.
             If e.Button = System.Windows.Forms.MouseButtons.Right Then
-                ' Setting CurrentCell to the clicked cell makes CurrentRow the clicked row, so the
-                ' fields below are read from the row under the pointer.
+                ' The clicked cell becomes current, and the fields below are read from the row
+                ' under the pointer.
                 If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then DataGridView_All.CurrentCell = DataGridView_All(e.ColumnIndex, e.RowIndex)
                 Dim i As Integer
                 With Me.DataGridView_All
@@ -277,13 +277,13 @@ Partial Public Class Unit_management
         Try
 
             If e.Button = System.Windows.Forms.MouseButtons.Right Then
-                ' The clicked cell becomes current so that CurrentRow below is the tenant row
-                ' under the pointer.
-                DataGridView_Tenant.CurrentCell = DataGridView_Tenant(e.ColumnIndex, e.RowIndex)
+                ' The clicked cell becomes current, and the fields below are read from the tenant
+                ' row under the pointer.
+                If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then DataGridView_Tenant.CurrentCell = DataGridView_Tenant(e.ColumnIndex, e.RowIndex)
                 Dim j As Integer
                 With Me.DataGridView_Tenant
                     If e.RowIndex >= 0 Then
-                        j = .CurrentRow.Index
+                        j = e.RowIndex
                         DGV_Tenant_Account_Number_Ram = .Rows(j).Cells("Tenant_Account_Number").Value.ToString
                         First_Name_Ram = .Rows(j).Cells("First_Name").Value.ToString
                         Last_Name_Ram = .Rows(j).Cells("Last_Name").Value.ToString
@@ -366,14 +366,14 @@ Partial Public Class Unit_management
         Try
 
             If e.Button = System.Windows.Forms.MouseButtons.Right Then
-                ' The clicked cell becomes current so that CurrentRow below is the owner row under
-                ' the pointer.
-                DataGridView_Owner.CurrentCell = DataGridView_Owner(e.ColumnIndex, e.RowIndex)
+                ' The clicked cell becomes current, and the fields below are read from the owner
+                ' row under the pointer.
+                If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then DataGridView_Owner.CurrentCell = DataGridView_Owner(e.ColumnIndex, e.RowIndex)
                 Dim i As Integer
                 With Me.DataGridView_Owner
                     If e.RowIndex >= 0 Then
 
-                        i = .CurrentRow.Index
+                        i = e.RowIndex
                         DGV_Owner_Account_Number_Ram = .Rows(i).Cells("Account_Number").Value.ToString
                         First_Name_Ram = .Rows(i).Cells("First_Name").Value.ToString
                         Last_Name_Ram = .Rows(i).Cells("Last_Name").Value.ToString

@@ -158,8 +158,8 @@ Public Class expenses
 
                 'Row Selection Context Menu
                 If e.RowIndex >= 0 Then
-                    .CurrentCell = .Item(e.ColumnIndex, e.RowIndex)
-                    x = .CurrentRow.Index
+                    If e.ColumnIndex >= 0 Then .CurrentCell = .Item(e.ColumnIndex, e.RowIndex)
+                    x = e.RowIndex
                     Transaction_Reference_Number_Ram = .Rows(x).Cells("Transaction_Reference_Number").Value.ToString()
                     Transaction_Date_Ram = .Rows(x).Cells("Transaction_Date").Value.ToString()
                     Transaction_Type_Ram = .Rows(x).Cells("Transaction_Type").Value.ToString()
