@@ -88,6 +88,14 @@ Module Module_All_In_On
         End If
     End Function
 
+    ' An export that fails before Excel is shown quits the hidden instance.
+    Sub QuitHiddenExcel(ByVal excel As Object)
+        If excel IsNot Nothing AndAlso Not excel.Visible Then
+            excel.DisplayAlerts = False
+            excel.Quit()
+        End If
+    End Sub
+
     Public Function ConvertTextToImage(ByVal txt As String, _
                                      ByVal fontname As String, _
                                      ByVal fontsize As Integer, _

@@ -368,13 +368,6 @@ Partial Public Class Unit_management
         End If
     End Sub
 
-    Private Sub QuitHiddenExcel(ByVal excel As Object)
-        If excel IsNot Nothing AndAlso Not excel.Visible Then
-            excel.DisplayAlerts = False
-            excel.Quit()
-        End If
-    End Sub
-
     Private Sub Button_Export_To_Excel_Owner_Click(sender As Object, e As EventArgs) Handles Button_Export_To_Excel_Owner.Click
         Me.Cursor = Cursors.WaitCursor
         Button_Export_To_Excel_Owner.Visible = False

@@ -78,6 +78,7 @@ Partial Public Class Unit_management
             Catch ex As Exception
                 MsgBox(ex.Message & " MS Excel not found..", MsgBoxStyle.Information, "AlbeLia®")
                 connection.Close()
+                QuitHiddenExcel(xcel)
                 Me.Button_Export_To_Excel_Tenant.Visible = True
                 Me.Label_Exporting_Tenant.Visible = False
                 Me.ProgressBar_Excel_Tenant.Visible = False
@@ -90,6 +91,7 @@ Partial Public Class Unit_management
 
         Catch ex As Exception
             MsgBox(ex.Message & " MS Excel not found..", MsgBoxStyle.Information, "AlbeLia®")
+            QuitHiddenExcel(xcel)
         End Try
         Me.Button_Export_To_Excel_Tenant.Visible = True
         Me.Label_Exporting_Tenant.Visible = False

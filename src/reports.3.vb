@@ -172,6 +172,7 @@ Partial Public Class reports
         Catch ex As Exception
             Cursor = Cursors.Default
             MsgBox(ex.Message & " MS Excel not found..", 64, "AlbeLia®")
+            QuitHiddenExcel(xlApp)
         End Try
         ' Repeated after the Try so the button and progress controls are restored on failure as
         ' well.
