@@ -1132,8 +1132,9 @@ Partial Public Class preferences
                 End If
             End If
 
-            ' The new tenant fee works like membership. It makes no comparison with the stored
-            ' settings, is written and logged on every save, and sets no resident start months.
+            ' The new tenant fee works like membership. While its box is checked, it makes no
+            ' comparison with the stored settings, is written and logged on every save, and sets no
+            ' resident start months.
             If CheckBox_New_Tenant.Checked = do_next Then
                 If RadioButton_New_Tenant_FA.Checked = True Then
                     If TextBox_New_Tenant_FA.Text = String.Empty Then
@@ -1220,14 +1221,16 @@ Partial Public Class preferences
                     End If
                 End If
             Else
-                ' Unlike membership, every save with the box unchecked writes a zero fee and logs
-                ' the deactivation again.
-                new_tenant_fee_bill = "No"
-                new_tenant_amount = 0
-                ExecuteNonQuery("update " & TableName2 & " set New_Tenant_Fee='" & new_tenant_amount & "',New_Tenant_Bill='" & new_tenant_fee_bill & "' where KB_ID='" & My.Settings.KB_ID & "'", connection)
-                Log("New Tenant Fee bill is deactivated.")
-                ExecuteNonQuery("insert into " & TableName4 & " (KB_ID, Log_Date, Log) values ('" & My.Settings.KB_ID & "','" & Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & "','" & MySqlHelper.EscapeString(TextBox_Log.Text) & "')", connection)
-                TextBox_Log.Clear()
+                ' As with membership, the box unchecked writes a zero fee and logs the
+                ' deactivation only when the stored flag is "Yes".
+                If return_data.Rows(0)("New_Tenant_Bill").ToString = "Yes" Then
+                    new_tenant_fee_bill = "No"
+                    new_tenant_amount = 0
+                    ExecuteNonQuery("update " & TableName2 & " set New_Tenant_Fee='" & new_tenant_amount & "',New_Tenant_Bill='" & new_tenant_fee_bill & "' where KB_ID='" & My.Settings.KB_ID & "'", connection)
+                    Log("New Tenant Fee bill is deactivated.")
+                    ExecuteNonQuery("insert into " & TableName4 & " (KB_ID, Log_Date, Log) values ('" & My.Settings.KB_ID & "','" & Date.Now.ToString("yyyy-MM-dd HH:mm:ss") & "','" & MySqlHelper.EscapeString(TextBox_Log.Text) & "')", connection)
+                    TextBox_Log.Clear()
+                End If
             End If
 
             ' The other bill carries no amount, so only the Other_Bill flag is toggled. This
