@@ -182,6 +182,14 @@ Partial Public Class preferences
                         Dim temp_string As String = TextBox_Incentive.Text
                         temp_string = temp_string.TrimEnd(".")
                         officer_incentive_amount = temp_string
+                        If officer_incentive_amount <= 0 Then
+                            Label_Connecting.Visible = False
+                            Cursor = Cursors.Default
+                            MsgBox("Officer monthly incentive amount should be greater than zero.", MsgBoxStyle.Information, "AlbeLia®")
+                            TextBox_Incentive.SelectAll()
+                            TextBox_Incentive.Focus()
+                            Exit Sub
+                        End If
 
                         ' Only amounts below 99999 are accepted. 99999 itself and anything above
                         ' it are refused, and focus returns to the box.
