@@ -459,9 +459,9 @@ Partial Public Class preferences
     Private Sub CheckBox_Electricity_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox_Electricity.CheckedChanged
         Me.Cursor = Cursors.WaitCursor
         Dim dt_preference As New DataTable
-        If connection.State = 0 Then connection.Open()
-        LoadDB("select * from " & TableName2 & " where KB_ID='" & My.Settings.KB_ID & "'", dt_preference, connection)
         Try
+            If connection.State = 0 Then connection.Open()
+            LoadDB("select * from " & TableName2 & " where KB_ID='" & My.Settings.KB_ID & "'", dt_preference, connection)
             If dt_preference.Rows.Count = 0 Then
                 Select Case CheckBox_Electricity.Checked
                     Case True

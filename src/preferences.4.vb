@@ -89,11 +89,10 @@ Partial Public Class preferences
 
         Dim DataTable1 As New DataTable
 
-        If connection.State = ConnectionState.Closed Then connection.Open()
-
-        LoadDB("select * from " + TableName2 + " where KB_ID='" + MySqlHelper.EscapeString(My.Settings.KB_ID) + "'", DataTable1, connection)
-
         Try
+            If connection.State = ConnectionState.Closed Then connection.Open()
+
+            LoadDB("select * from " + TableName2 + " where KB_ID='" + MySqlHelper.EscapeString(My.Settings.KB_ID) + "'", DataTable1, connection)
 
             ' With no KB_ID row, the controls are set the same way as for a null fee.
             If DataTable1.Rows.Count = 0 OrElse IsDBNull(DataTable1.Rows(0).Item("Membership_Fee")) Then
@@ -191,11 +190,10 @@ Partial Public Class preferences
 
         Dim DataTable1 As New DataTable
 
-        If connection.State = ConnectionState.Closed Then connection.Open()
-
-        LoadDB("select * from " + TableName2 + " where KB_ID='" + MySqlHelper.EscapeString(My.Settings.KB_ID) + "'", DataTable1, connection)
-
         Try
+            If connection.State = ConnectionState.Closed Then connection.Open()
+
+            LoadDB("select * from " + TableName2 + " where KB_ID='" + MySqlHelper.EscapeString(My.Settings.KB_ID) + "'", DataTable1, connection)
 
             If DataTable1.Rows.Count = 0 OrElse IsDBNull(DataTable1.Rows(0).Item("New_Tenant_Fee")) Then
 
