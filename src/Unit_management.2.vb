@@ -55,11 +55,10 @@ Partial Public Class Unit_management
         End If
         If Char.IsDigit(e.KeyChar) Then
             If Not TextBox_Area.Text.IndexOf(".") = -1 Then
-                ' The limit is measured on the whole text, not the caret position. For "12.5" the
-                ' dot is at 2 and the length is 4, below 5, so a digit is accepted. For "12.50"
-                ' the length is 5, so every further digit is refused, even one typed before the
-                ' dot.
-                If TextBox_Area.Text.Length >= TextBox_Area.Text.IndexOf(".") + 3 Then
+                ' Only a caret after the dot is limited. For "12.5" the dot is at 2 and the length
+                ' is 4, below 5, so a digit is accepted. For "12.50" the length is 5, so a further
+                ' decimal digit is refused, while one typed before the dot is not.
+                If TextBox_Area.SelectionStart > TextBox_Area.Text.IndexOf(".") AndAlso TextBox_Area.Text.Length >= TextBox_Area.Text.IndexOf(".") + 3 Then
                     e.Handled = True : Exit Sub
                 End If
             End If

@@ -23,7 +23,7 @@ Public Class expenses
         ElseIf (e.KeyChar = ".") Then
             e.Handled = False
             ' the below code will restrict input to currency format.
-        ElseIf (Char.IsDigit(e.KeyChar)) AndAlso (Textbox_Amount.Text.IndexOf(".") <> -1) AndAlso (Textbox_Amount.Text.Length >= (Textbox_Amount.Text.IndexOf(".") + 3)) Then
+        ElseIf (Char.IsDigit(e.KeyChar)) AndAlso (Textbox_Amount.Text.IndexOf(".") <> -1) AndAlso (Textbox_Amount.SelectionStart > Textbox_Amount.Text.IndexOf(".") AndAlso Textbox_Amount.Text.Length >= (Textbox_Amount.Text.IndexOf(".") + 3)) Then
             e.Handled = True
         End If
     End Sub

@@ -40,7 +40,7 @@ Public Class other_income
 
         If Char.IsDigit(e.KeyChar) AndAlso Not Textbox_Amount.Text.IndexOf(".") = -1 Then
 
-            If Textbox_Amount.Text.Length >= Textbox_Amount.Text.IndexOf(".") + 3 Then
+            If Textbox_Amount.SelectionStart > Textbox_Amount.Text.IndexOf(".") AndAlso Textbox_Amount.Text.Length >= Textbox_Amount.Text.IndexOf(".") + 3 Then
                 e.Handled = True
             End If
         End If

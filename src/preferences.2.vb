@@ -34,10 +34,9 @@ Partial Public Class preferences
             If TextBox_Monthly_Dues_FA.Text.IndexOf(".") = -1 Then Return
 
             ' For example, "12.3" has its point at index 2 and a length of 4, which is below 5, so
-            ' the digit is accepted. "12.34" has a length of 5, so further digits are refused. The
-            ' test uses the whole length rather than the caret position, so once two decimals
-            ' exist no digit can be typed before the point or over a selection.
-            If TextBox_Monthly_Dues_FA.Text.Length >= TextBox_Monthly_Dues_FA.Text.IndexOf(".") + 3 Then
+            ' the digit is accepted. "12.34" has a length of 5, so further digits after the point
+            ' are refused, while digits before the point are not.
+            If TextBox_Monthly_Dues_FA.SelectionStart > TextBox_Monthly_Dues_FA.Text.IndexOf(".") AndAlso TextBox_Monthly_Dues_FA.Text.Length >= TextBox_Monthly_Dues_FA.Text.IndexOf(".") + 3 Then
                 e.Handled = True
             End If
         End If
@@ -89,7 +88,7 @@ Partial Public Class preferences
         If Char.IsDigit(e.KeyChar) Then
             If TextBox_Monthly_Dues_PSM.Text.IndexOf(".") = -1 Then Return
 
-            If TextBox_Monthly_Dues_PSM.Text.Length >= TextBox_Monthly_Dues_PSM.Text.IndexOf(".") + 3 Then
+            If TextBox_Monthly_Dues_PSM.SelectionStart > TextBox_Monthly_Dues_PSM.Text.IndexOf(".") AndAlso TextBox_Monthly_Dues_PSM.Text.Length >= TextBox_Monthly_Dues_PSM.Text.IndexOf(".") + 3 Then
                 e.Handled = True
             End If
         End If
@@ -125,7 +124,7 @@ Partial Public Class preferences
 
             ' For example, "3.25" has length 4, which reaches 1 + 3, so no further digit is
             ' accepted.
-            If TextBox_Water_Rate.Text.Length >= TextBox_Water_Rate.Text.IndexOf(".") + 3 Then
+            If TextBox_Water_Rate.SelectionStart > TextBox_Water_Rate.Text.IndexOf(".") AndAlso TextBox_Water_Rate.Text.Length >= TextBox_Water_Rate.Text.IndexOf(".") + 3 Then
                 e.Handled = True
             End If
         End If
@@ -159,7 +158,7 @@ Partial Public Class preferences
         If Char.IsDigit(e.KeyChar) Then
             If TextBox_Water_Minimum.Text.IndexOf(".") = -1 Then Return
 
-            If TextBox_Water_Minimum.Text.Length >= TextBox_Water_Minimum.Text.IndexOf(".") + 3 Then
+            If TextBox_Water_Minimum.SelectionStart > TextBox_Water_Minimum.Text.IndexOf(".") AndAlso TextBox_Water_Minimum.Text.Length >= TextBox_Water_Minimum.Text.IndexOf(".") + 3 Then
                 e.Handled = True
             End If
         End If
@@ -193,7 +192,7 @@ Partial Public Class preferences
         If Char.IsDigit(e.KeyChar) Then
             If TextBox_Water_Connection.Text.IndexOf(".") = -1 Then Return
 
-            If TextBox_Water_Connection.Text.Length >= TextBox_Water_Connection.Text.IndexOf(".") + 3 Then
+            If TextBox_Water_Connection.SelectionStart > TextBox_Water_Connection.Text.IndexOf(".") AndAlso TextBox_Water_Connection.Text.Length >= TextBox_Water_Connection.Text.IndexOf(".") + 3 Then
                 e.Handled = True
             End If
         End If
@@ -227,7 +226,7 @@ Partial Public Class preferences
         If Char.IsDigit(e.KeyChar) Then
             If TextBox_Electricity_Rate.Text.IndexOf(".") = -1 Then Return
 
-            If TextBox_Electricity_Rate.Text.Length >= TextBox_Electricity_Rate.Text.IndexOf(".") + 3 Then
+            If TextBox_Electricity_Rate.SelectionStart > TextBox_Electricity_Rate.Text.IndexOf(".") AndAlso TextBox_Electricity_Rate.Text.Length >= TextBox_Electricity_Rate.Text.IndexOf(".") + 3 Then
                 e.Handled = True
             End If
         End If
@@ -261,7 +260,7 @@ Partial Public Class preferences
         If Char.IsDigit(e.KeyChar) Then
             If TextBox_Electricity_Minimum.Text.IndexOf(".") = -1 Then Return
 
-            If TextBox_Electricity_Minimum.Text.Length >= TextBox_Electricity_Minimum.Text.IndexOf(".") + 3 Then
+            If TextBox_Electricity_Minimum.SelectionStart > TextBox_Electricity_Minimum.Text.IndexOf(".") AndAlso TextBox_Electricity_Minimum.Text.Length >= TextBox_Electricity_Minimum.Text.IndexOf(".") + 3 Then
                 e.Handled = True
             End If
         End If
@@ -296,7 +295,7 @@ Partial Public Class preferences
         If Char.IsDigit(e.KeyChar) Then
             If TextBox_Electricity_Connection.Text.IndexOf(".") = -1 Then Return
 
-            If TextBox_Electricity_Connection.Text.Length >= TextBox_Electricity_Connection.Text.IndexOf(".") + 3 Then
+            If TextBox_Electricity_Connection.SelectionStart > TextBox_Electricity_Connection.Text.IndexOf(".") AndAlso TextBox_Electricity_Connection.Text.Length >= TextBox_Electricity_Connection.Text.IndexOf(".") + 3 Then
                 e.Handled = True
             End If
         End If
@@ -330,7 +329,7 @@ Partial Public Class preferences
         If Char.IsDigit(e.KeyChar) Then
             If TextBox_Parking_Fee.Text.IndexOf(".") = -1 Then Return
 
-            If TextBox_Parking_Fee.Text.Length >= TextBox_Parking_Fee.Text.IndexOf(".") + 3 Then
+            If TextBox_Parking_Fee.SelectionStart > TextBox_Parking_Fee.Text.IndexOf(".") AndAlso TextBox_Parking_Fee.Text.Length >= TextBox_Parking_Fee.Text.IndexOf(".") + 3 Then
                 e.Handled = True
             End If
         End If
@@ -364,7 +363,7 @@ Partial Public Class preferences
         If Char.IsDigit(e.KeyChar) Then
             If TextBox_Membership_FA.Text.IndexOf(".") = -1 Then Return
 
-            If TextBox_Membership_FA.Text.Length >= TextBox_Membership_FA.Text.IndexOf(".") + 3 Then
+            If TextBox_Membership_FA.SelectionStart > TextBox_Membership_FA.Text.IndexOf(".") AndAlso TextBox_Membership_FA.Text.Length >= TextBox_Membership_FA.Text.IndexOf(".") + 3 Then
                 e.Handled = True
             End If
         End If

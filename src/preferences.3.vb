@@ -18,7 +18,7 @@ Partial Public Class preferences
             ' The first dot is let through. Backspace and permitted digits match no branch and
             ' keep the default Handled of False.
             e.Handled = False
-        ElseIf Char.IsDigit(e.KeyChar) AndAlso TextBox_Membership_PSM.Text.IndexOf(".") <> -1 AndAlso TextBox_Membership_PSM.Text.Length >= TextBox_Membership_PSM.Text.IndexOf(".") + 3 Then
+        ElseIf Char.IsDigit(e.KeyChar) AndAlso TextBox_Membership_PSM.Text.IndexOf(".") <> -1 AndAlso TextBox_Membership_PSM.SelectionStart > TextBox_Membership_PSM.Text.IndexOf(".") AndAlso TextBox_Membership_PSM.Text.Length >= TextBox_Membership_PSM.Text.IndexOf(".") + 3 Then
             e.Handled = True
         End If
     End Sub
@@ -40,7 +40,7 @@ Partial Public Class preferences
             e.Handled = True
         ElseIf e.KeyChar = "." Then
             e.Handled = False
-        ElseIf Char.IsDigit(e.KeyChar) AndAlso TextBox_New_Tenant_FA.Text.IndexOf(".") <> -1 AndAlso TextBox_New_Tenant_FA.Text.Length >= TextBox_New_Tenant_FA.Text.IndexOf(".") + 3 Then
+        ElseIf Char.IsDigit(e.KeyChar) AndAlso TextBox_New_Tenant_FA.Text.IndexOf(".") <> -1 AndAlso TextBox_New_Tenant_FA.SelectionStart > TextBox_New_Tenant_FA.Text.IndexOf(".") AndAlso TextBox_New_Tenant_FA.Text.Length >= TextBox_New_Tenant_FA.Text.IndexOf(".") + 3 Then
             e.Handled = True
         End If
     End Sub
@@ -63,7 +63,7 @@ Partial Public Class preferences
             e.Handled = True
         ElseIf e.KeyChar = "." Then
             e.Handled = False
-        ElseIf Char.IsDigit(e.KeyChar) AndAlso TextBox_New_Tenant_PSM.Text.IndexOf(".") <> -1 AndAlso TextBox_New_Tenant_PSM.Text.Length >= TextBox_New_Tenant_PSM.Text.IndexOf(".") + 3 Then
+        ElseIf Char.IsDigit(e.KeyChar) AndAlso TextBox_New_Tenant_PSM.Text.IndexOf(".") <> -1 AndAlso TextBox_New_Tenant_PSM.SelectionStart > TextBox_New_Tenant_PSM.Text.IndexOf(".") AndAlso TextBox_New_Tenant_PSM.Text.Length >= TextBox_New_Tenant_PSM.Text.IndexOf(".") + 3 Then
             e.Handled = True
         End If
     End Sub
@@ -83,7 +83,7 @@ Partial Public Class preferences
             e.Handled = True
         ElseIf e.KeyChar = "." Then
             e.Handled = False
-        ElseIf Char.IsDigit(e.KeyChar) AndAlso TextBox_Incentive.Text.IndexOf(".") <> -1 AndAlso TextBox_Incentive.Text.Length >= TextBox_Incentive.Text.IndexOf(".") + 3 Then
+        ElseIf Char.IsDigit(e.KeyChar) AndAlso TextBox_Incentive.Text.IndexOf(".") <> -1 AndAlso TextBox_Incentive.SelectionStart > TextBox_Incentive.Text.IndexOf(".") AndAlso TextBox_Incentive.Text.Length >= TextBox_Incentive.Text.IndexOf(".") + 3 Then
             e.Handled = True
         End If
     End Sub
