@@ -436,11 +436,11 @@ Public Class HelpKB
                 connection.Open()
             End If
 
-            ' The term is wrapped as '%term%', so a match can fall anywhere in the text. Only
-            ' backslashes and single quotes are escaped. Any % or _ that reaches the term keeps
-            ' its LIKE wildcard meaning. The status filter limits results to rows written by the
+            ' The term is wrapped as '%term%', so a match can fall anywhere in the text.
+            ' Backslashes, underscores and single quotes are escaped, so an underscore typed in
+            ' the box matches only itself. The status filter limits results to rows written by the
             ' save button.
-            LoadDB("select help_text,help_node from " & TableName7 & " where help_text like '%" & TextBoxSearch.Text.Replace("\", "\\").Replace("'", "''") & "%' and status='kb_help'", search_data, connection)
+            LoadDB("select help_text,help_node from " & TableName7 & " where help_text like '%" & TextBoxSearch.Text.Replace("\", "\\").Replace("_", "\_").Replace("'", "''") & "%' and status='kb_help'", search_data, connection)
 
             ' Zero rows and any positive count are the only two cases. A failed query goes to
             ' Catch and leaves both the grid and the tree as they were.

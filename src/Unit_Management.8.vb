@@ -90,7 +90,7 @@ Partial Public Class Unit_management
                    " Account_Number Like @Search", DT,
                    New MySqlParameter("@KB_ID", My.Settings.KB_ID),
                    New MySqlParameter("@Unit_Number", Label_Unit_Number.Text),
-                   New MySqlParameter("@Search", TextBox_Search_Owner.Text & "%"))
+                   New MySqlParameter("@Search", TextBox_Search_Owner.Text.Replace("_", "\_") & "%"))
                 If DT.Rows.Count > 0 Then
                     DataGridView_Owner.DataSource = Nothing
                     DataGridView_Owner.DataSource = DT
@@ -120,7 +120,7 @@ Partial Public Class Unit_management
                        " Last_Name like @Search", DT,
                        New MySqlParameter("@KB_ID", My.Settings.KB_ID),
                        New MySqlParameter("@Unit_Number", Label_Unit_Number.Text),
-                       New MySqlParameter("@Search", TextBox_Search_Owner.Text & "%"))
+                       New MySqlParameter("@Search", TextBox_Search_Owner.Text.Replace("_", "\_") & "%"))
                 If DT.Rows.Count > 0 Then
                     DataGridView_Owner.DataSource = Nothing
                     DataGridView_Owner.DataSource = DT
@@ -206,7 +206,7 @@ Partial Public Class Unit_management
                    " Last_Name like @Search", DT,
                    New MySqlParameter("@KB_ID", My.Settings.KB_ID),
                    New MySqlParameter("@Unit_Number", Label_Unit_Number.Text),
-                   New MySqlParameter("@Search", TextBox_Search_Tenant.Text & "%"))
+                   New MySqlParameter("@Search", TextBox_Search_Tenant.Text.Replace("_", "\_") & "%"))
             If DT.Rows.Count > 0 Then
                 DataGridView_Tenant.DataSource = Nothing
                 DataGridView_Tenant.DataSource = DT

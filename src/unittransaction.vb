@@ -310,9 +310,9 @@ Public Class unittransaction
             If CheckBox_Include_Past_Owner.Checked = True Then
                 If CheckBoxSearchbyAccountNumber.Checked = True Then
                     ' This is a prefix match, so "SANT" finds SANTOS. EscapeString handles quotes,
-                    ' but % and _ in the text still act as LIKE wildcards. The key filter lets _
-                    ' through, so an underscore matches any single character.
-                    LoadDB("select Unit_Number,Account_Number,First_Name,Last_Name,Mobile_Phone,Email_Address,Status,Unit_Location from " & TableName5 & " where KB_ID='" & My.Settings.KB_ID & "' and Account_Number like'" + MySqlHelper.EscapeString(TextBoxSearch.Text) + "%'", dt, connection)
+                    ' and the underscore that the key filter lets through is escaped, so it matches
+                    ' only itself.
+                    LoadDB("select Unit_Number,Account_Number,First_Name,Last_Name,Mobile_Phone,Email_Address,Status,Unit_Location from " & TableName5 & " where KB_ID='" & My.Settings.KB_ID & "' and Account_Number like'" + MySqlHelper.EscapeString(TextBoxSearch.Text.Replace("_", "\_")) + "%'", dt, connection)
                     If dt.Rows.Count > 0 Then
                         DataGridView_Unit_Transaction.DataSource = Nothing
                         DataGridView_Unit_Transaction.DataSource = dt
@@ -327,7 +327,7 @@ Public Class unittransaction
                 End If
 
                 If CheckBoxSearchbyLastName.Checked = True Then
-                    LoadDB("select Unit_Number,Account_Number,First_Name,Last_Name,Mobile_Phone,Email_Address,Status,Unit_Location from " & TableName5 & " where KB_ID='" & My.Settings.KB_ID & "' and Last_Name like'" + MySqlHelper.EscapeString(TextBoxSearch.Text) + "%'", dt, connection)
+                    LoadDB("select Unit_Number,Account_Number,First_Name,Last_Name,Mobile_Phone,Email_Address,Status,Unit_Location from " & TableName5 & " where KB_ID='" & My.Settings.KB_ID & "' and Last_Name like'" + MySqlHelper.EscapeString(TextBoxSearch.Text.Replace("_", "\_")) + "%'", dt, connection)
                     If dt.Rows.Count > 0 Then
                         DataGridView_Unit_Transaction.DataSource = Nothing
                         DataGridView_Unit_Transaction.DataSource = dt
@@ -340,7 +340,7 @@ Public Class unittransaction
                 End If
             ElseIf CheckBox_Include_Past_Owner.Checked = False Then
                 If CheckBoxSearchbyAccountNumber.Checked = True Then
-                    LoadDB("select Unit_Number,Account_Number,First_Name,Last_Name,Mobile_Phone,Email_Address,Status,Unit_Location from " & TableName5 & " where KB_ID='" & My.Settings.KB_ID & "' and Status='Present Owner' and Account_Number like'" + MySqlHelper.EscapeString(TextBoxSearch.Text) + "%'", dt, connection)
+                    LoadDB("select Unit_Number,Account_Number,First_Name,Last_Name,Mobile_Phone,Email_Address,Status,Unit_Location from " & TableName5 & " where KB_ID='" & My.Settings.KB_ID & "' and Status='Present Owner' and Account_Number like'" + MySqlHelper.EscapeString(TextBoxSearch.Text.Replace("_", "\_")) + "%'", dt, connection)
                     If dt.Rows.Count > 0 Then
                         DataGridView_Unit_Transaction.DataSource = Nothing
                         DataGridView_Unit_Transaction.DataSource = dt
@@ -353,7 +353,7 @@ Public Class unittransaction
                 End If
 
                 If CheckBoxSearchbyLastName.Checked = True Then
-                    LoadDB("select Unit_Number,Account_Number,First_Name,Last_Name,Mobile_Phone,Email_Address,Status,Unit_Location from " & TableName5 & " where KB_ID='" & My.Settings.KB_ID & "' and Status='Present Owner' and Last_Name like'" + MySqlHelper.EscapeString(TextBoxSearch.Text) + "%'", dt, connection)
+                    LoadDB("select Unit_Number,Account_Number,First_Name,Last_Name,Mobile_Phone,Email_Address,Status,Unit_Location from " & TableName5 & " where KB_ID='" & My.Settings.KB_ID & "' and Status='Present Owner' and Last_Name like'" + MySqlHelper.EscapeString(TextBoxSearch.Text.Replace("_", "\_")) + "%'", dt, connection)
                     If dt.Rows.Count > 0 Then
                         DataGridView_Unit_Transaction.DataSource = Nothing
                         DataGridView_Unit_Transaction.DataSource = dt
