@@ -118,11 +118,9 @@ Partial Public Class Generate
                                         Log(DateTimePickerTD.Value.ToString("yyyy-MM-dd").ToString & vbTab & dt2.Rows(x).Item("Transaction_Reference_Number").ToString & vbTab & String.Format("{0,14}", FormatNumber(dt2.Rows(x).Item("Amount"), 2)) & vbTab & vbTab & dt2.Rows(x).Item("Transaction_Type").ToString & " : " & dt2.Rows(x).Item("Bill_Status").ToString)
                                     End If
                                 Case "Parking Fee bill"
-                                    ' Parking fee rows are printed only when the account's
-                                    ' Vehicles value is above zero. This needs a TableName5 row
-                                    ' for the account. With none, Rows(0) throws, and the Catch
-                                    ' stops the whole run.
-                                    If CDec(dt.Rows(0).Item("Vehicles")) > 0 Then
+                                    ' Parking fee rows are printed only when the account has a
+                                    ' TableName5 row whose Vehicles value is above zero.
+                                    If dt.Rows.Count > 0 AndAlso dt.Rows(0).Item("Vehicles").ToString <> "" AndAlso CDec(dt.Rows(0).Item("Vehicles")) > 0 Then
                                         If dt2.Rows(x).Item("Bill_Status").ToString = "Paid" Then
                                             Log(DateTimePickerTD.Value.ToString("yyyy-MM-dd").ToString & vbTab & dt2.Rows(x).Item("Transaction_Reference_Number").ToString & vbTab & String.Format("{0,14}", FormatNumber(dt2.Rows(x).Item("Amount"), 2)) & vbTab & vbTab & dt2.Rows(x).Item("Transaction_Type").ToString & " for " & DateTimePickerFMY.Value.ToString("yyyy-MM").ToString & " : " & dt2.Rows(x).Item("Payment_Reference").ToString)
                                         Else

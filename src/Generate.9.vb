@@ -181,10 +181,9 @@ Partial Public Class Generate
 
                                 Case "Parking Fee bill"
                                     ' AndAlso reads vehicle.Rows(0) only when parking billing is
-                                    ' on. If the account has no vehicle row, this throws, and the
-                                    ' Catch below ends the whole run, including any accounts not
-                                    ' yet printed.
-                                    If HOA.Rows(0).Item("Parking_Bill").ToString = "Yes" AndAlso CDec(vehicle.Rows(0).Item("Vehicles")) > 0 Then
+                                    ' on. An account with no vehicle row or an empty count gets no
+                                    ' parking line.
+                                    If HOA.Rows(0).Item("Parking_Bill").ToString = "Yes" AndAlso vehicle.Rows.Count > 0 AndAlso vehicle.Rows(0).Item("Vehicles").ToString <> "" AndAlso CDec(vehicle.Rows(0).Item("Vehicles")) > 0 Then
                                         Log(CStr((DateTimePickerTD.Value).ToString("yyyy-MM-dd")) _
                                         + vbTab + billing.Rows(i).Item("Transaction_Reference_Number").ToString() _
                                         + vbTab + String.Format("{0,14}", (FormatNumber(billing.Rows(i).Item("Amount"), 2))) _
