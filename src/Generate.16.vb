@@ -406,9 +406,9 @@ Partial Public Class Generate
                     Next
                 End If
 
-                ' This also fires when rows exist but add up to zero, for example when every
-                ' Amount is null. The header is printed either way.
-                If gross_income = 0 Then
+                ' This fires only when no row was listed; rows that add up to zero are followed
+                ' by their total. The header is printed either way.
+                If dt.Rows.Count + dt4.Rows.Count = 0 Then
                     Log("---No available record in this particular period.---")
                 Else
                     Log(" ")
