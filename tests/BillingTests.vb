@@ -160,6 +160,13 @@ Public Class BillingTests
                    Assert.False(Billing.Button_Bill_Manual.Enabled)
                    Billing.Textbox_Amount.Text = "75.50"
                    Assert.True(Billing.Button_Bill_Manual.Enabled)
+                   ' With two decimals, a digit is still taken before the point but not after it.
+                   For Each caret In {0, 5}
+                       Dim key As New KeyPressEventArgs("1"c)
+                       Billing.Textbox_Amount.SelectionStart = caret
+                       GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Billing.Textbox_Amount, {key})
+                       Assert.Equal(caret = 5, key.Handled)
+                   Next
                    Billing.TextBox_Particulars.Text = "GATE KEY"
                    Billing.Button_Bill_Manual.PerformClick()
                    Dim row = Bills(acct, "Others bill").Rows(0)

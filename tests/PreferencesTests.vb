@@ -93,6 +93,9 @@ Public Class PreferencesTests
                    Assert.Equal({"Yes", "25.00", "150.00", "1000.00"}, {row("Water_Bill"), row("Water_Rate").ToString(), row("Water_Minimum").ToString(), row("Water_Connection_Fee").ToString()})
                    Assert.Equal(FirstDayOfMonth(Date.Now).Date, CDate(Db.Scalar("select Previous_Month_Year_Water from previoustb where KB_ID=@p0 and Account_Number='000000001'", kb)))
                    Assert.Equal(1L, Logged(kb, "Water bill is activated."))
+                   ' Fees that were already off are not written or logged again.
+                   Assert.Equal(0L, Logged(kb, "Membership Fee bill is deactivated."))
+                   Assert.Equal(0L, Logged(kb, "New Tenant Fee bill is deactivated."))
                    Assert.Equal(0L, Logged(kb, "Association name updated"))
                    Assert.Equal(0L, Logged(kb, "Gmail Account updated"))
                    Assert.Equal(0L, Logged(kb, "App Password updated"))

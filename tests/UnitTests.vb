@@ -172,6 +172,8 @@ Public Class UnitTests
                    Dim kb = Account("No")
                    Owner(kb, 1, "100000001", "SANTOS", "Present Owner", Now.AddDays(-3))
                    Tenant(kb, 1, "300000001", "REYES", "Present Tenant", Now.AddDays(-2))
+                   ' An earlier tenant of the same name, who is back.
+                   Db.Exec("insert into tenanttb (KB_ID,Unit_Number,Tenant_Account_Number,First_Name,Last_Name,Status,Tenant_Date_Started) values (@p0,1,'300000000','PEDRO','LIM','Past Tenant',@p1)", kb, Now.AddDays(-5))
                    Dim f = Open()
                    Click(f.DataGridView_All, RowOf(f.DataGridView_All, "Account_Number", "100000001"))
                    f.add_new_tenant.PerformClick()
@@ -201,6 +203,7 @@ Public Class UnitTests
                    Owner(kb, 1, "100000001", "SANTOS", "Present Owner", Now.AddDays(-3))
                    Tenant(kb, 1, "300000001", "REYES", "Past Tenant", Now.AddDays(-2))
                    Tenant(kb, 1, "300000002", "CRUZ", "Present Tenant", Now.AddDays(-1))
+                   Tenant(kb, 2, "300000003", "REYES", "Present Tenant", Now.AddDays(-1))
                    Dim f = Open()
                    Click(f.DataGridView_All, RowOf(f.DataGridView_All, "Account_Number", "100000001"))
                    f.view_all_tenants.PerformClick()
@@ -218,6 +221,8 @@ Public Class UnitTests
 
                    Assert.Equal("09189999999", Db.Scalar("select Mobile_Phone from tenanttb where KB_ID=@p0 and Tenant_Account_Number='300000001'", kb))
                    Assert.Equal("09181234567", Db.Scalar("select Mobile_Phone from tenanttb where KB_ID=@p0 and Tenant_Account_Number='300000002'", kb))
+                   ' A namesake in another unit is left alone.
+                   Assert.Equal("09181234567", Db.Scalar("select Mobile_Phone from tenanttb where KB_ID=@p0 and Tenant_Account_Number='300000003'", kb))
                    Assert.Contains("Tenant information of Unit Number 1 has been updated successfully.", Ui.Messages)
                    Assert.Equal(2, f.DataGridView_Tenant.Rows.Count)
                    NoErrors()
