@@ -1,4 +1,0 @@
-Partial Class Generate
-    Inherits System.Windows.Forms.Form
-
-End Class
