@@ -111,10 +111,8 @@ CREATE TABLE admintb (
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
 
 -- TableName3: one row per subscriber account (KB_ID), found by e-mail at sign-in.
--- package_unit_count is text on purpose: Main.Update_Number_Of_Units logs
--- "Number of units generated up to " + package_unit_count, and VB's + only concatenates when both
--- sides are strings (a number there makes VB parse the text as a Double and throw). Every numeric
--- use of it (<, For .. To, /, CInt) converts the text itself.
+-- package_unit_count is text; every numeric use of it (<, For .. To, /, CInt) converts the text
+-- itself.
 CREATE TABLE subscribertb (
   KB_ID               VARCHAR(20)   NOT NULL,
   email_address       VARCHAR(255)  NULL DEFAULT NULL,
