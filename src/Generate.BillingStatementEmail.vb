@@ -170,7 +170,7 @@ Partial Public Class Generate
 
                                 Case "Parking Fee bill"
 
-                                    If dtt.Rows.Count > 0 AndAlso dtt.Rows(0).Item("Vehicles").ToString <> "" AndAlso CDec(dtt.Rows(0).Item("Vehicles")) > 0 Then
+                                    If HasVehicles(dtt) Then
                                         Log(DateTimePickerTD.Value.ToString("yyyy-MM-dd").ToString + vbTab + dtb.Rows(j).Item("Transaction_Reference_Number").ToString + vbTab + String.Format("{0,14}", FormatNumber(dtb.Rows(j).Item("Amount"), 2)) + vbTab + vbTab + dtb.Rows(j).Item("Transaction_Type").ToString + " : (see details below)")
                                         Log(vbTab + vbTab + "No. of vehicles = " + dtt.Rows(0).Item("Vehicles").ToString)
                                         Log(vbTab + vbTab + "Monthly Parking Fee per vehicle = " + dtg.Rows(0).Item("Parking_Fee_Per_Vehicle").ToString)

@@ -159,7 +159,7 @@ Partial Public Class Generate
                                     If dt_hoa.Rows(0).Item("Parking_Bill").ToString = "Yes" Then
                                         ' With no vehicles row for the account, an empty count or
                                         ' a count of 0, the parking line is left out entirely.
-                                        If dt_vehicles.Rows.Count > 0 AndAlso dt_vehicles.Rows(0).Item("Vehicles").ToString <> "" AndAlso CDec(dt_vehicles.Rows(0).Item("Vehicles")) > 0 Then
+                                        If HasVehicles(dt_vehicles) Then
                                             Log(DateTimePickerTD.Value.ToString("yyyy-MM-dd").ToString & Chr(9) & dt_unpaid_bill.Rows(KB_row).Item("Transaction_Reference_Number").ToString & Chr(9) & String.Format("{0,14}", FormatNumber(dt_unpaid_bill.Rows(KB_row).Item("Amount"), 2)) & Chr(9) & Chr(9) & dt_unpaid_bill.Rows(KB_row).Item("Transaction_Type").ToString & " : (see details below)")
                                             Log(Chr(9) & Chr(9) & "No. of vehicles = " & dt_vehicles.Rows(0).Item("Vehicles").ToString)
                                             Log(Chr(9) & Chr(9) & "Monthly Parking Fee per vehicle = " & dt_hoa.Rows(0).Item("Parking_Fee_Per_Vehicle").ToString)
@@ -391,6 +391,14 @@ Partial Public Class Generate
         End Try
         Me.Cursor = Cursors.Default
     End Sub
+
+    ''' <summary>
+    ''' True when the account's first row holds a vehicle count above zero. No row or an empty
+    ''' count gives False, so the statement leaves out the parking line.
+    ''' </summary>
+    Private Shared Function HasVehicles(table As DataTable) As Boolean
+        Return table.Rows.Count > 0 AndAlso table.Rows(0)("Vehicles").ToString <> "" AndAlso CDec(table.Rows(0)("Vehicles")) > 0
+    End Function
 
     ''' <summary>
     ''' Fills the table from a parameterized query on the given connection. Fill adds rows to

@@ -183,7 +183,7 @@ Partial Public Class Generate
                                     ' AndAlso reads vehicle.Rows(0) only when parking billing is
                                     ' on. An account with no vehicle row or an empty count gets no
                                     ' parking line.
-                                    If HOA.Rows(0).Item("Parking_Bill").ToString = "Yes" AndAlso vehicle.Rows.Count > 0 AndAlso vehicle.Rows(0).Item("Vehicles").ToString <> "" AndAlso CDec(vehicle.Rows(0).Item("Vehicles")) > 0 Then
+                                    If HOA.Rows(0).Item("Parking_Bill").ToString = "Yes" AndAlso HasVehicles(vehicle) Then
                                         Log(CStr((DateTimePickerTD.Value).ToString("yyyy-MM-dd")) _
                                         + vbTab + billing.Rows(i).Item("Transaction_Reference_Number").ToString() _
                                         + vbTab + String.Format("{0,14}", (FormatNumber(billing.Rows(i).Item("Amount"), 2))) _

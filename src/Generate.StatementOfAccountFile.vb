@@ -120,7 +120,7 @@ Partial Public Class Generate
                                 Case "Parking Fee bill"
                                     ' Parking fee rows are printed only when the account has a
                                     ' TableName5 row whose Vehicles value is above zero.
-                                    If dt.Rows.Count > 0 AndAlso dt.Rows(0).Item("Vehicles").ToString <> "" AndAlso CDec(dt.Rows(0).Item("Vehicles")) > 0 Then
+                                    If HasVehicles(dt) Then
                                         If dt2.Rows(x).Item("Bill_Status").ToString = "Paid" Then
                                             Log(DateTimePickerTD.Value.ToString("yyyy-MM-dd").ToString & vbTab & dt2.Rows(x).Item("Transaction_Reference_Number").ToString & vbTab & String.Format("{0,14}", FormatNumber(dt2.Rows(x).Item("Amount"), 2)) & vbTab & vbTab & dt2.Rows(x).Item("Transaction_Type").ToString & " for " & DateTimePickerFMY.Value.ToString("yyyy-MM").ToString & " : " & dt2.Rows(x).Item("Payment_Reference").ToString)
                                         Else

@@ -137,7 +137,7 @@ Partial Public Class Generate
                                     ' utility row exists and has more than zero vehicles. The unpaid
                                     ' total below does not filter by transaction type, so unlisted
                                     ' parking bills still count in it.
-                                    If dt_payment_utility.Rows.Count > 0 AndAlso dt_payment_utility.Rows(0)("Vehicles").ToString <> "" AndAlso CDec(dt_payment_utility.Rows(0)("Vehicles")) > 0 Then
+                                    If HasVehicles(dt_payment_utility) Then
                                         If dt_transactions.Rows(rowIndex)("Bill_Status").ToString = "Paid" Then
                                             Log(DateTimePickerTD.Value.ToString("yyyy-MM-dd").ToString & vbTab & dt_transactions.Rows(rowIndex)("Transaction_Reference_Number").ToString & vbTab & String.Format("{0,14}", FormatNumber(dt_transactions.Rows(rowIndex)("Amount"), 2)) & vbTab & vbTab & dt_transactions.Rows(rowIndex)("Transaction_Type").ToString & " for " & DateTimePickerFMY.Value.ToString("yyyy-MM").ToString & " : " & dt_transactions.Rows(rowIndex)("Payment_Reference").ToString)
                                         Else
