@@ -25,7 +25,7 @@ Partial Public Class preferences
                     package_adapter.Fill(package)
                 End Using
             End Using
-            Using unit_command As New MySqlCommand("select max(Unit_Number) as max_unit_number from " & TableName5 & " where KB_ID=@KB_ID", connection)
+            Using unit_command As New MySqlCommand("select ifnull(max(Unit_Number),0) as max_unit_number from " & TableName5 & " where KB_ID=@KB_ID", connection)
                 unit_command.Parameters.AddWithValue("@KB_ID", My.Settings.KB_ID)
                 Using unit_adapter As New MySqlDataAdapter(unit_command)
                     unit_adapter.Fill(existing_unit)
@@ -35,7 +35,8 @@ Partial Public Class preferences
             'If unit harvested is less than the package unit count
             If existing_unit.Rows(0)("max_unit_number") < package.Rows(0)("package_unit_count") Then
                 ' Numbering continues after the highest stored Unit_Number, so existing units are
-                ' not inserted again. Example: max 3 with a package of 5 inserts units 4 and 5.
+                ' not inserted again. Example: max 3 with a package of 5 inserts units 4 and 5; with no
+                ' units yet the max is 0, so units 1 to 5 go in.
                 Dim count As Integer = existing_unit.Rows(0)("max_unit_number") + 1
                 For ctr As Integer = count To package.Rows(0)("package_unit_count")
                     BackgroundWorker2.ReportProgress(ctr)

@@ -74,8 +74,7 @@ Public Class PreferencesTests
                    Ui.Reset()
                    Dim kb = Db.NewAccount("ACTIVE", 30, 3)
                    ' As a first-run Save and one owner leave it; the package has grown to 5 units.
-                   Db.Exec("update admintb set Gmail_ID='hoa@gmail.com', App_Password='pw', OMI='No', Officer_Monthly_Incentive=0, Monthly_Dues_Bill='Yes', Monthly_Dues=1500, Monthly_Dues_Fixed_Amount='Yes', " &
-                           "Water_Bill='No', Electricity_Bill='No', Parking_Bill='No', Membership_Bill='No', New_Tenant_Bill='No', Other_Bill='No', App_Installation_Date=NOW() where KB_ID=@p0", kb)
+                   Saved(kb)
                    Db.Exec("update unittb set Account_Number='000000001', First_Name='Ana', Last_Name='Cruz', Status='Present Owner', Active='Yes' where KB_ID=@p0 and Unit_Number=1", kb)
                    Db.Exec("update subscribertb set package_unit_count='5' where KB_ID=@p0", kb)
                    My.Forms.preferences = Nothing
@@ -103,7 +102,24 @@ Public Class PreferencesTests
                    Assert.Equal(5L, CLng(Value("select count(*) from unittb where KB_ID=@p0", kb)))
                    Assert.Equal(1L, Logged(kb, "Maximum number of units subscribed: 5"))
                    Assert.True(form.IsDisposed)
+
+                   ' An account with no unit rows yet gets the whole package.
+                   Dim bare = Db.NewAccount("ACTIVE", 30, 0)
+                   Saved(bare)
+                   Db.Exec("update subscribertb set package_unit_count='2' where KB_ID=@p0", bare)
+                   Ui.Messages.Clear()
+                   My.Forms.preferences = Nothing
+                   preferences.Show()
+                   preferences.Button_Preferences_Update.PerformClick()
+                   Assert.True(Ui.WaitFor(Function() Ui.Messages.Contains("Preferences updated successfully.")), String.Join(" / ", Ui.Messages))
+                   Assert.Equal(2L, CLng(Value("select count(*) from unittb where KB_ID=@p0", bare)))
                End Sub)
+    End Sub
+
+    ''' <summary>As a first-run Save leaves the settings.</summary>
+    Private Shared Sub Saved(kb As String)
+        Db.Exec("update admintb set Gmail_ID='hoa@gmail.com', App_Password='pw', OMI='No', Officer_Monthly_Incentive=0, Monthly_Dues_Bill='Yes', Monthly_Dues=1500, Monthly_Dues_Fixed_Amount='Yes', " &
+                "Water_Bill='No', Electricity_Bill='No', Parking_Bill='No', Membership_Bill='No', New_Tenant_Bill='No', Other_Bill='No', App_Installation_Date=NOW() where KB_ID=@p0", kb)
     End Sub
 End Class
 
