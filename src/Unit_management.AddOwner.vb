@@ -74,15 +74,15 @@ Partial Public Class Unit_management
             Exit Sub
         End If
 
-        If TextBox_Area.Text = String.Empty Then
+        If TextBox_Area.Text = String.Empty OrElse Not IsNumeric(TextBox_Area.Text) Then
             Cursor = Cursors.Default
             MsgBox("Please fill in Unit Area in square meter.", vbInformation, title:="AlbeLia®")
             TextBox_Area.Focus()
             Exit Sub
         End If
 
-        ' Only an exact zero is rejected. The text must already parse as a number for CDec, and
-        ' this line sits outside any Try.
+        ' Only an exact zero is rejected. The check above lets only numbers reach CDec, which sits
+        ' outside any Try.
         If CDec(TextBox_Area.Text) = 0 Then
             Cursor = Cursors.Default
             MsgBox("Unit area should not be zero.", vbInformation, title:="AlbeLia®")

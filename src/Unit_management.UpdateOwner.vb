@@ -63,7 +63,7 @@ Partial Public Class Unit_management
             Return
         End If
 
-        If TextBox_Area.Text = String.Empty Then
+        If TextBox_Area.Text = String.Empty OrElse Not IsNumeric(TextBox_Area.Text) Then
             Me.Cursor = Cursors.Default
             MsgBox("Please fill in Unit Area in square meter.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "AlbeLia®")
             TextBox_Area.Focus()

@@ -139,6 +139,11 @@ Public Class UnitTests
                    Click(f.DataGridView_All, RowOf(f.DataGridView_All, "Account_Number", "100000001"))
                    f.edit_owner.PerformClick()
                    Assert.Equal("SANTOS", f.Textbox_Last_Name.Text)
+                   ' An area that is no number is asked for again.
+                   f.TextBox_Area.Text = "."
+                   f.Button_Update_Owner.PerformClick()
+                   Assert.Contains("Please fill in Unit Area in square meter.", Ui.Messages)
+                   f.TextBox_Area.Text = "50"
                    f.Textbox_Mobile.Text = "09170000009"
                    f.Button_Update_Owner.PerformClick()
                    ' An edit that leaves a non-officer as he was gives no incentive.
@@ -351,6 +356,10 @@ Public Class UnitTests
                    FillOwner(f, "")
                    f.Button_Add_Owner.PerformClick()
                    Assert.Contains("Please fill in Last Name.", Ui.Messages)
+                   f.Textbox_Last_Name.Text = "GARCIA"
+                   f.TextBox_Area.Text = "."
+                   f.Button_Add_Owner.PerformClick()
+                   Assert.Contains("Please fill in Unit Area in square meter.", Ui.Messages)
                    Assert.Equal(0, Count("select count(*) from unittb where KB_ID=@p0 and Account_Number is not null", kb))
                    NoErrors()
                    f.Close()
